@@ -1,0 +1,230 @@
+using System;
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+
+namespace IMActX8
+{
+	/// <summary>
+	/// Dual interface; the vtable order of these members must match the type library, since
+	/// early-bound calls depend on slot position.
+	/// </summary>
+	[ComImport]
+	[Guid("7995D7FA-A379-499C-9247-682EC12C2E49")]
+	[TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
+	public interface IImageControl
+	{
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(45)]
+    bool GetFileName();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(52)]
+    void Brightness([In] short BrightValue);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(53)]
+    void Invert();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(54)]
+    void MirrorVertical();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(55)]
+    void MirrorHorizontal();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(56)]
+    void ImageCut();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(57)]
+    void ImageCopy();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(58)]
+    void ImagePaste();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(59)]
+    void RePaint();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(60)]
+    void PrintImage();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(61)]
+    void PrintStart([In] bool SelectPrinter);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(62)]
+    void PrintNextPage();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(63)]
+    void PrintEndDoc();
+
+    /// <summary>
+    /// BackColor is an OLE_COLOR, a 32-bit COLORREF value, not a .NET Color.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(64)]
+    int Rotate([In] int Degrees, [In][ComAliasName("stdole.OLE_COLOR")] uint BackColor);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(65)]
+    void Filter([In] enumFilterTypes FilterType);
+
+    /// <summary>
+    /// hPalette is an OLE_HANDLE, a 32-bit handle passed as int.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(66)]
+    void ReduceToPalette([In][ComAliasName("stdole.OLE_HANDLE")] int hPalette);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(67)]
+    void ScaleImage([In] int newWidth, [In] int newHeight);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(68)]
+    void Gamma([In] float GammaValue);
+
+    /// <summary>
+    /// Channel is a bit mask from Channels; All is 7 (Red 4 + Green 2 + Blue 1).
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(69)]
+    void Contrast([In] short Percentage, [In] short Median, [In] Channels Channel);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(70)]
+    void CreateBitmap([In] int Width, [In] int Height, [In] short BitDepth);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(71)]
+    void IncreaseTo([In] short BitDepth);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(72)]
+    void ReduceTo([In] int nColors, [In] bool GreyScale, [In] bool OptimizedPalette);
+
+    /// <summary>
+    /// SaveAttributes is optional; when omitted, interop passes a missing-parameter VARIANT.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(73)]
+    [return: MarshalAs(UnmanagedType.BStr)]
+    string SaveAs([In][MarshalAs(UnmanagedType.BStr)] string FileName, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object SaveAttributes);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(74)]
+    void Refresh();
+
+    /// <summary>
+    /// let_ marks a by-value property put; the picture is passed as IPictureDisp from stdole.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(75)]
+    [SpecialName]
+    void let_VBPicture([In][MarshalAs(UnmanagedType.Interface)][ComAliasName("stdole.IPictureDisp")] stdole.IPictureDisp pVal);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(-522)]
+    [SpecialName]
+    void let_MouseIcon([In][MarshalAs(UnmanagedType.Interface)][ComAliasName("stdole.IPictureDisp")] stdole.IPictureDisp pVal);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(79)]
+    [TypeLibFunc(TypeLibFuncFlags.FHidden)]
+    void OnStartPage([In][MarshalAs(UnmanagedType.IUnknown)] object piUnk);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(80)]
+    [TypeLibFunc(TypeLibFuncFlags.FHidden)]
+    void OnEndPage();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(81)]
+    void SaveToStream();
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(82)]
+    void FilterLow([In] int Offset, [In] int Scale, [In][MarshalAs(UnmanagedType.Struct)] ref object Kernel);
+
+    /// <summary>
+    /// hWnd is an OLE_HANDLE passed as a 32-bit int.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(84)]
+    void Capture([In][ComAliasName("stdole.OLE_HANDLE")] int hWnd, [In] short Options);
+
+    /// <summary>
+    /// Get and set share DispId 85 as one indexed property; index selects a palette entry.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(85)]
+    [SpecialName]
+    int get_Red([In] short index);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(85)]
+    [SpecialName]
+    void set_Red([In] short index, [In] int pVal);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(86)]
+    [TypeLibFunc(TypeLibFuncFlags.FNonBrowsable)]
+    [SpecialName]
+    int get_Green([In] short index);
+
+		[MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(86)]
+    [TypeLibFunc(TypeLibFuncFlags.FNonBrowsable)]
+    [SpecialName]
+    void set_Green([In] short index, [In] int pVal);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+		[DispId(87)]
+    [TypeLibFunc(TypeLibFuncFlags.FNonBrowsable)]
+    [SpecialName]
+    int get_Blue([In] short index);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(87)]
+    [TypeLibFunc(TypeLibFuncFlags.FNonBrowsable)]
+    [SpecialName]
+    void set_Blue([In] short index, [In] int pVal);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(88)]
+    void Crop([In] int Left, [In] int Top, [In] int Right, [In] int Bottom);
+
+    /// <summary>
+    /// All optional arguments are VARIANTs passed by ref; pass Type.Missing to omit any of them.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(90)]
+    void Merge([In][MarshalAs(UnmanagedType.IDispatch)] object SrcImage, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object xOffset, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object yOffset, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Options, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Transparency, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object TransparentRGB);
+
+    /// <summary>
+    /// Start and Len are optional VARIANTs; the row comes back as a VARIANT.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+		[DispId(91)]
+    [return: MarshalAs(UnmanagedType.Struct)]
+    object GetRow([In] int Row, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Start, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Len);
+
+    /// <summary>
+    /// Bits is passed by ref as a VARIANT; Start is optional.
+    /// </summary>
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(92)]
+    void SetRow([In] int Row, [In][MarshalAs(UnmanagedType.Struct)] ref object Bits, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Start);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(93)]
+    void Deskew([Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Quality, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object BgColor);
+	}
+}
