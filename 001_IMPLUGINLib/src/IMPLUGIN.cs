@@ -5,6 +5,28 @@ namespace IMPLUGINLib {
 [System.Runtime.InteropServices.TypeLibTypeAttribute(((System.Int16)(4160)))]
 public interface IPlugIn {
     
+    [System.Runtime.InteropServices.DispIdAttribute(1)]
+    [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
+    [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+    string get_Title([System.Runtime.InteropServices.InAttribute()] int nIndex);
+    
+    [System.Runtime.InteropServices.DispIdAttribute(6)]
+    string Directory {
+        [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        get;
+        [param: System.Runtime.InteropServices.InAttribute()]
+        [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        set;
+    }
+    
+    [System.Runtime.InteropServices.DispIdAttribute(7)]
+    int PlugInCount {
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        get;
+    }
+    
     [System.Runtime.InteropServices.DispIdAttribute(2)]
     [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
     [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
@@ -63,7 +85,6 @@ public interface _PlugInEvents {
 }
 
 [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-[System.Runtime.InteropServices.TypeLibTypeAttribute(((System.Int16)(16)))]
 public delegate void _PlugInEvents_StatusEventHandler([System.Runtime.InteropServices.InAttribute()] short nPercent);
 
 public interface _PlugInEvents_Event {
@@ -83,6 +104,28 @@ public interface PlugIn : IPlugIn {
 [System.Runtime.InteropServices.ComSourceInterfacesAttribute("IMPLUGINLib._PlugInEvents\0\0")]
 [System.Runtime.InteropServices.TypeLibTypeAttribute(((System.Int16)(2)))]
 public class PlugInClass : IPlugIn, PlugIn, _PlugInEvents_Event {
+    
+    [System.Runtime.InteropServices.DispIdAttribute(1)]
+    [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
+    [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+    public virtual extern string get_Title([System.Runtime.InteropServices.InAttribute()] int nIndex);
+    
+    [System.Runtime.InteropServices.DispIdAttribute(6)]
+    public virtual extern string Directory {
+        [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        get;
+        [param: System.Runtime.InteropServices.InAttribute()]
+        [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        set;
+    }
+    
+    [System.Runtime.InteropServices.DispIdAttribute(7)]
+    public virtual extern int PlugInCount {
+        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        get;
+    }
     
     [System.Runtime.InteropServices.DispIdAttribute(2)]
     [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)]

@@ -226,5 +226,410 @@ namespace IMActX8
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(93)]
     void Deskew([Optional][In][MarshalAs(UnmanagedType.Struct)] ref object Quality, [Optional][In][MarshalAs(UnmanagedType.Struct)] ref object BgColor);
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(77)]
+    [SpecialName]
+    [return: MarshalAs(UnmanagedType.BStr)]
+    string get_Extension([In] short index);
+
+    [DispId(1)]
+    string Picture
+    {
+        [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(-514)]
+    bool Enabled
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(2)]
+    int ImageWidth
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(3)]
+    int ImageHeight
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(4)]
+    int ImageColors
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(5)]
+    int ScaleLeft
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(6)]
+    int ScaleTop
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(7)]
+    int ScaleWidth
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(8)]
+    bool Scrollbars
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(9)]
+    bool Select
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(10)]
+    short Magnification
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(11)]
+    int SrcLeft
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(12)]
+    int SrcTop
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(13)]
+    int SrcRight
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(14)]
+    int SrcBottom
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(15)]
+    bool AutoDraw
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(16)]
+    int ImageXRes
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(17)]
+    int ImageYRes
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(18)]
+    short ExtensionCount
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(19)]
+    string SaveOptions
+    {
+        [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(20)]
+    short PaletteEntries
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(21)]
+    int ImageFlags
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(22)]
+    short Quality
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(23)]
+    int EmbedLength
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(24)]
+    int EmbedOffset
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(25)]
+    string Ext
+    {
+        [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(26)]
+    int DisplayColors
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(27)]
+    bool AppendImage
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(28)]
+    bool StatusEnabled
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(29)]
+    int hDC
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(30)]
+    int hDIB
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(31)]
+    int hImage
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(32)]
+    int hPalette
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(33)]
+    int PrnHdc
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(34)]
+    string MemoryFormat
+    {
+        [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(35)]
+    int ImageDataSize
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(36)]
+    int hImageData
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(37)]
+    int Pages
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(38)]
+    int PageNumber
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(39)]
+    int DstTop
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(40)]
+    int DstLeft
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(41)]
+    int DstRight
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(42)]
+    int DstBottom
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(43)]
+    int LoadStatus
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(-525)]
+    int ReadyState
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(-515)]
+    int hWnd
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(44)]
+    int ScaleHeight
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(46)]
+    enumCompression Compression
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(47)]
+    enumAutoScale AutoScale
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(48)]
+    enumOverwrite Overwrite
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(49)]
+    enumScaleMethod ScaleMethod
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(50)]
+    enumDitherMethod DitherMethod
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(-501)]
+    [ComAliasName("stdole.OLE_COLOR")] uint BackColor
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(75)]
+    [ComAliasName("stdole.IPictureDisp")] stdole.IPictureDisp VBPicture
+    {
+        [return: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [param: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(-504)]
+    short BorderStyle
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(76)]
+    enumMousePointer MousePointer
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(-522)]
+    [ComAliasName("stdole.IPictureDisp")] stdole.IPictureDisp MouseIcon
+    {
+        [return: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+        [param: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] set;
+    }
+
+    [DispId(83)]
+    short ImageBitDepth
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
+
+    [DispId(89)]
+    object ImageAttributes
+    {
+        [return: MarshalAs(UnmanagedType.IDispatch)] [MethodImpl(MethodImplOptions.InternalCall)] get;
+    }
 	}
 }

@@ -219,6 +219,409 @@ namespace IMActX8
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern void Dummy([In] ref MergeFlags __MIDL_0021);
+        [DispId(77)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [SpecialName]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string get_Extension([In] short index);
+        [DispId(1)]
+        public virtual extern string Picture
+        {
+            [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(-514)]
+        public virtual extern bool Enabled
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(2)]
+        public virtual extern int ImageWidth
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(3)]
+        public virtual extern int ImageHeight
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(4)]
+        public virtual extern int ImageColors
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(5)]
+        public virtual extern int ScaleLeft
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(6)]
+        public virtual extern int ScaleTop
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(7)]
+        public virtual extern int ScaleWidth
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(8)]
+        public virtual extern bool Scrollbars
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(9)]
+        public virtual extern bool Select
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(10)]
+        public virtual extern short Magnification
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(11)]
+        public virtual extern int SrcLeft
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(12)]
+        public virtual extern int SrcTop
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(13)]
+        public virtual extern int SrcRight
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(14)]
+        public virtual extern int SrcBottom
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(15)]
+        public virtual extern bool AutoDraw
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(16)]
+        public virtual extern int ImageXRes
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(17)]
+        public virtual extern int ImageYRes
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(18)]
+        public virtual extern short ExtensionCount
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(19)]
+        public virtual extern string SaveOptions
+        {
+            [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(20)]
+        public virtual extern short PaletteEntries
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(21)]
+        public virtual extern int ImageFlags
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(22)]
+        public virtual extern short Quality
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(23)]
+        public virtual extern int EmbedLength
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(24)]
+        public virtual extern int EmbedOffset
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(25)]
+        public virtual extern string Ext
+        {
+            [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(26)]
+        public virtual extern int DisplayColors
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(27)]
+        public virtual extern bool AppendImage
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(28)]
+        public virtual extern bool StatusEnabled
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(29)]
+        public virtual extern int hDC
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(30)]
+        public virtual extern int hDIB
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(31)]
+        public virtual extern int hImage
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(32)]
+        public virtual extern int hPalette
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(33)]
+        public virtual extern int PrnHdc
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(34)]
+        public virtual extern string MemoryFormat
+        {
+            [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(35)]
+        public virtual extern int ImageDataSize
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(36)]
+        public virtual extern int hImageData
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(37)]
+        public virtual extern int Pages
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(38)]
+        public virtual extern int PageNumber
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(39)]
+        public virtual extern int DstTop
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(40)]
+        public virtual extern int DstLeft
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(41)]
+        public virtual extern int DstRight
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(42)]
+        public virtual extern int DstBottom
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(43)]
+        public virtual extern int LoadStatus
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(-525)]
+        public virtual extern int ReadyState
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(-515)]
+        public virtual extern int hWnd
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(44)]
+        public virtual extern int ScaleHeight
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(46)]
+        public virtual extern enumCompression Compression
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(47)]
+        public virtual extern enumAutoScale AutoScale
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(48)]
+        public virtual extern enumOverwrite Overwrite
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(49)]
+        public virtual extern enumScaleMethod ScaleMethod
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(50)]
+        public virtual extern enumDitherMethod DitherMethod
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(-501)]
+        [ComAliasName("stdole.OLE_COLOR")] public virtual extern uint BackColor
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(75)]
+        [ComAliasName("stdole.IPictureDisp")] public virtual extern stdole.IPictureDisp VBPicture
+        {
+            [return: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [param: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(-504)]
+        public virtual extern short BorderStyle
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(76)]
+        public virtual extern enumMousePointer MousePointer
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(-522)]
+        [ComAliasName("stdole.IPictureDisp")] public virtual extern stdole.IPictureDisp MouseIcon
+        {
+            [return: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+            [param: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] set;
+        }
+
+        [DispId(83)]
+        public virtual extern short ImageBitDepth
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
+
+        [DispId(89)]
+        public virtual extern object ImageAttributes
+        {
+            [return: MarshalAs(UnmanagedType.IDispatch)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)] get;
+        }
     }
 
     #endregion Coclasses
@@ -417,67 +820,113 @@ namespace IMActX8
         void ImgChanged();
     }
 
+    /// <summary>
+    /// Coclass interface of ImageControlClass.
+    /// </summary>
+    [CoClass(typeof(ImageControlClass))]
+    [Guid("7995D7FA-A379-499C-9247-682EC12C2E49")]
+    [ComImport]
+    public interface ImageControl : IImageControl, _IImageControlEvents_Event
+    {
+    }
+
+    [Guid("0F3D7A52-96C4-4E0B-9C36-2A8B51E4D7A1")]
+    [InterfaceType(ComInterfaceType.InterfaceIsIUnknown)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComImport]
+    public interface IImvbCtrlFactory
+    {
+    }
+
+    /// <summary>
+    /// The event providers take handlers through their add_ and remove_ methods, so these declare
+    /// nothing.
+    /// </summary>
+    [ComVisible(false)]
+    public interface _IImageControlEvents_Event
+    {
+    }
+
+    [ComVisible(false)]
+    public interface _IImageControlImgChanged_Event
+    {
+    }
+
+    /// <summary>
+    /// Coclass interface of AttributeClass: one image attribute, as listed by ImageAttributes.
+    /// </summary>
+    [CoClass(typeof(AttributeClass))]
+    [Guid("9043509D-595A-4AD1-B80A-69A829B3EBB8")]
+    [ComImport]
+    public interface Attribute : IAttribute
+    {
+        [DispId(1)]
+        string Name { [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(2)]
+        tagDataType Type { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(3)]
+        object Value { [return: MarshalAs(UnmanagedType.Struct)] [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(4)]
+        int Flags { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+    }
+
+    /// <summary>
+    /// Coclass interface of AttributesClass.
+    /// </summary>
+    [CoClass(typeof(AttributesClass))]
+    [Guid("0C7AC109-3D8F-42E2-874D-D2D0C69E2F9F")]
+    [ComImport]
+    public interface Attributes : IAttributes
+    {
+    }
+
     #endregion Interfaces
 
     #region Delegates
 
     /// <summary>
-    /// Delegates are hidden and not COM-visible; they exist only for the .NET event adapters, and
+    /// Delegates are not COM-visible; they exist only for the .NET event adapters, and
     /// their signatures must match the matching source method exactly.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _IImageControlEvents_ClickEventHandler();
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _IImageControlEvents_DblClickEventHandler();
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_KeyDownEventHandler([In] short KeyCode, [In] short Shift);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_KeyPressEventHandler([In] short KeyAscii);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_KeyUpEventHandler([In] short KeyCode, [In] short Shift);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_MouseDownEventHandler([In] short Button, [In] short Shift, [In] float X, [In] float Y);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_MouseMoveEventHandler([In] short Button, [In] short Shift, [In] float X, [In] float Y);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_MouseUpEventHandler([In] short Button, [In] short Shift, [In] float X, [In] float Y);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _IImageControlEvents_PaintEventHandler();
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_ReadyStateChangeEventHandler();
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_ScrollEventHandler([In] float ScaleLeft, [In] float ScaleTop);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_SelectEventHandler([In] float X1, [In] float Y1, [In] float X2, [In] float Y2);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void _IImageControlEvents_StatusEventHandler([In] int Percentage);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _IImageControlImgChanged_ImgChangedEventHandler();
 

@@ -81,5 +81,38 @@ namespace FXLib
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), DispId(-552)]
         public virtual extern void AboutBox();
+        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(4)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string get_Image([In] short nIndex);
+        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(4)]
+        public virtual extern void set_Image([In] short nIndex, [In, MarshalAs(UnmanagedType.BStr)] string pVal);
+        [DispId(-501), ComAliasName("stdole.OLE_COLOR")]
+        public virtual extern uint BackColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-503), ComAliasName("stdole.OLE_COLOR")]
+        public virtual extern uint BorderColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-505)]
+        public virtual extern int BorderWidth { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-514)]
+        public virtual extern bool Enabled { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-515), ComAliasName("stdole.OLE_HANDLE")]
+        public virtual extern int Window { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(-516)]
+        public virtual extern bool TabStop { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-519)]
+        public virtual extern bool BorderVisible { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-521)]
+        public virtual extern int MousePointer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-522), ComAliasName("stdole.IPictureDisp")]
+        public virtual extern stdole.IPictureDisp MouseIcon { [return: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] get; [param: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1)]
+        public virtual extern bool Continuous { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(10)]
+        public virtual extern string BaseDir { [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get; [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(11)]
+        public virtual extern int GlobalDelay { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(12)]
+        public virtual extern bool FixedPalette { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(19)]
+        public virtual extern int ImageCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
 }

@@ -72,5 +72,38 @@ namespace FXLib
         void set_ImageDelay(short nIndex, [In] int pVal);
         [DispId(-552), MethodImpl(MethodImplOptions.InternalCall)]
         void AboutBox();
+        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(4)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        string get_Image([In] short nIndex);
+        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(4)]
+        void set_Image([In] short nIndex, [In, MarshalAs(UnmanagedType.BStr)] string pVal);
+        [DispId(-501), ComAliasName("stdole.OLE_COLOR")]
+        uint BackColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-503), ComAliasName("stdole.OLE_COLOR")]
+        uint BorderColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-505)]
+        int BorderWidth { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-514)]
+        bool Enabled { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-515), ComAliasName("stdole.OLE_HANDLE")]
+        int Window { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(-516)]
+        bool TabStop { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-519)]
+        bool BorderVisible { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-521)]
+        int MousePointer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-522), ComAliasName("stdole.IPictureDisp")]
+        stdole.IPictureDisp MouseIcon { [return: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] get; [param: MarshalAs(UnmanagedType.Interface)] [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1)]
+        bool Continuous { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(10)]
+        string BaseDir { [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get; [param: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(11)]
+        int GlobalDelay { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(12)]
+        bool FixedPalette { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(19)]
+        int ImageCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
 }
