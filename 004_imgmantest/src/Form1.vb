@@ -94,7 +94,7 @@ ErrOpenHandler:
     End Sub
 
     Private Sub mnuNoScale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNoScale.Click
-        IM.AutoScale = IMActX8.enumAutoScale.AutoScaleOff
+        IM.AutoScale = IMActX8.enumAutoScale.NoScale
         IM.Magnification = 100
 
         IM.Refresh()
@@ -336,7 +336,7 @@ ErrOpenHandler:
         IMTwain.DebugLogFile = "C:\imTwain.txt"
 
         'Change the units of measurement to centimeters
-        IMTwain.SetCapability(258, ImTwain80.Units.twun_centimeter, 4)
+        IMTwain.SetCapability(258, ImTwain80.Units.Centimeters, 4)
         MsgBox("Using Centimeters")
         'Get the bottom right of the capablity area, USE THESE AS THE USER limit 
         IMTwain.GetCapability(4369, attrib, lngRC)

@@ -245,7 +245,7 @@ namespace IM8_Twain_CSharp
 			imtwain.NegotiateCapability(FrameLayoutCapability, ly);
 
 			// This scan requests colour pixels.
-			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.ICAP_PIXELTYPE), ImTwain80.PixelTypes.TWPT_RGB);
+			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Pixel_Type), ImTwain80.PixelTypes.TWPT_RGB);
 
 			// Limits this transfer to a single page.
 			imtwain.MaxPages = 1;
@@ -272,16 +272,16 @@ namespace IM8_Twain_CSharp
 			//We want to iterate through all scanned images.
 
 			//Turn on the document feeder
-			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.CAP_FEEDERENABLED), true);
+			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Feeder_Enabled), true);
 
 			//Feed the pages automatically
-			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.CAP_AUTOFEED), true);
+			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Auto_Feed), true);
 			
 			//Scan both sides of each page
-			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.CAP_DUPLEXENABLED), true);
+			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Duplex_Enabled), true);
 
 			// Turn off the progress indicators
-			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.CAP_INDICATORS), false);
+			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Indicators), false);
 	
 			//Scan upto 10 pages
 			imtwain.MaxPages = 10;
@@ -311,7 +311,7 @@ namespace IM8_Twain_CSharp
 			imtwain.DebugLogFile="C:\\imTwain.txt";
 
 			// Set scanner units to Centimeters
-			imtwain.SetCapability(Convert.ToInt32(ImTwain80.Capabilities.ICAP_UNITS), Convert.ToInt32(ImTwain80.Units.CM), Convert.ToInt32(ImTwain80.DataTypes.UINT16));
+			imtwain.SetCapability(Convert.ToInt32(ImTwain80.Capabilities.Unit), Convert.ToInt32(ImTwain80.Units.Centimeters), Convert.ToInt32(ImTwain80.DataTypes.UINT16));
 			// Units are set before the physical size is read, so the width and height below come
 			// back in centimetres and the frame agrees with them.
 			System.Windows.Forms.MessageBox.Show("Using Centimeters!","ImageMan8 Twain");
@@ -336,7 +336,7 @@ namespace IM8_Twain_CSharp
 			imtwain.MaxPages = 1;
 
 			//Transfer the scanned images through memory
-			imtwain.TransferMode = ImTwain80.Transfer.MEM;
+			imtwain.TransferMode = ImTwain80.Transfer.memoryXfer;
 
 			//true to turn on Scanner User Interface
 			scannedFrame = imtwain.ScanPage(true);
@@ -389,7 +389,7 @@ namespace IM8_Twain_CSharp
 
 		private void Form1_Load(object sender, System.EventArgs e)
 		{
-			im1.Overwrite = IMActX8.enumOverwrite.Replace;	
+			im1.Overwrite = IMActX8.enumOverwrite.Yes;	
 		}
 	}
 }
