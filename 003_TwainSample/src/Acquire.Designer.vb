@@ -106,7 +106,7 @@ Partial Class Acquire
         '
         Me.ImgMan.Location = New System.Drawing.Point(320, 336)
         Me.ImgMan.Name = "ImgMan"
-        Me.ImgMan.OcxState = CType(resources.GetObject("ImgMan.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.ImgMan.OcxState = CType(resources.GetObject("ImgMan.OcxState"), AxIMActX8.AxImageControl.State)
         Me.ImgMan.Size = New System.Drawing.Size(192, 192)
         Me.ImgMan.TabIndex = 10
         Me.ImgMan.Visible = False
@@ -116,7 +116,7 @@ Partial Class Acquire
         Me.ImTwain.Enabled = True
         Me.ImTwain.Location = New System.Drawing.Point(320, 256)
         Me.ImTwain.Name = "ImTwain"
-        Me.ImTwain.OcxState = CType(resources.GetObject("ImTwain.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.ImTwain.OcxState = CType(resources.GetObject("ImTwain.OcxState"), AxImTwain80.AxImTwain.State)
         Me.ImTwain.Size = New System.Drawing.Size(32, 32)
         Me.ImTwain.TabIndex = 11
         '

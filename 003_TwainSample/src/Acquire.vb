@@ -604,7 +604,7 @@ Gona:
                         layout.Frame.Bottom = 11
                     Case TagData.CustomPaperSizes.US_Legal
                         layout.Frame.Bottom = 14
-                    Case TagData.CustomPaperSizes.A4
+                    Case TagData.CustomPaperSizes.A4_Letter
                         ' A4 is 21 x 29.7 when the source accepts centimetres, otherwise about 8.3
                         ' x 11.7 in inches.
                         If ImTwain.NegotiateCapability(ImTwain80.Capabilities.Unit, ImTwain80.Units.Centimeters) Then

@@ -118,7 +118,7 @@ Partial Public Class MainFrm
         '
         Me.ImgMan.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ImgMan.Name = "ImgMan"
-        Me.ImgMan.OcxState = CType(resources.GetObject("ImgMan.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.ImgMan.OcxState = CType(resources.GetObject("ImgMan.OcxState"), AxIMActX8.AxImageControl.State)
         Me.ImgMan.Size = New System.Drawing.Size(445, 408)
         Me.ImgMan.TabIndex = 0
         '
