@@ -610,6 +610,7 @@ Gona:
                         If ImTwain.NegotiateCapability(ImTwain80.Capabilities.Unit, ImTwain80.Units.Centimeters) Then
                             layout.Frame.Right = 21
                             layout.Frame.Bottom = 29.7
+                            custom = True
                         Else
                             layout.Frame.Right = 8.3
                             layout.Frame.Bottom = 11.7
