@@ -81,12 +81,12 @@ namespace Stubs
                 foreach (_IImageControlEvents sink in Sinks<_IImageControlEvents>()) sink.Status(100);
         }
 
-        private void Write(string path)
+        private void Write(string path, AttributeList attributes)
         {
             string ext = Path.GetExtension(path).ToLowerInvariant();
             if (ext == ".tif" || ext == ".tiff")
             {
-                TiffCodec.Write(path, pages, compression, appendImage);
+                TiffCodec.Write(path, pages, compression, appendImage, attributes == null ? null : attributes.Items);
                 return;
             }
             ImageFormat format = ext == ".bmp" ? ImageFormat.Bmp : ext == ".png" ? ImageFormat.Png
@@ -125,7 +125,7 @@ namespace Stubs
                 if (overwrite == enumOverwrite.Prompt && MessageBox.Show("Replace " + FileName + "?", "Save", MessageBoxButtons.YesNo) != DialogResult.Yes)
                     return "";
             }
-            Write(FileName);
+            Write(FileName, SaveAttributes as AttributeList);
             return FileName;
         }
 
@@ -246,7 +246,7 @@ namespace Stubs
                 }
             }
             Page scaled = new Page(newWidth, newHeight, page.Depth, page.Dpi, px);
-            if (scaleMethod == enumScaleMethod.AntiAlias && page.Depth < 24) scaled.Depth = 24;
+            if (scaleMethod == enumScaleMethod.AntiAlias && page.Depth < 24) scaled.Depth = page.Depth == 1 ? 8 : 24;
             Replace(scaled);
         }
 
@@ -352,9 +352,17 @@ namespace Stubs
         int IImageControl.DstTop { get { return dstTop; } set { dstTop = value; } }
         int IImageControl.DstRight { get { return dstRight; } set { dstRight = value; } }
         int IImageControl.DstBottom { get { return dstBottom; } set { dstBottom = value; } }
-        object IImageControl.ImageAttributes { get { throw No(); } }
+        object IImageControl.ImageAttributes { get { return new AttributeList(Need().Attributes()); } }
 
-        public void PrintImage() { throw No(); }
+        /// <summary>
+        /// PrnHdc holds a 32-bit device context handle. Mono's device contexts are 64-bit
+        /// pointers, so the handle can't name the printer page here, and nothing is drawn through
+        /// it.
+        /// </summary>
+        public void PrintImage()
+        {
+            throw new NotSupportedException("PrintImage: the 32-bit PrnHdc " + prnHdc + " can't name the printer page here, since device contexts are 64-bit pointers");
+        }
 
         int IImageControl.ScaleLeft { get { throw No(); } set { throw No(); } }
         int IImageControl.ScaleTop { get { throw No(); } set { throw No(); } }

@@ -31,14 +31,43 @@ namespace Stubs
                         raster[i] = unchecked((int)0xFF000000) | Tiff.GetR(p) << 16 | Tiff.GetG(p) << 8 | Tiff.GetB(p);
                     }
                     int depth = bps[0].ToInt() * spp[0].ToInt();
-                    pages.Add(new Page(w, h, depth, xres == null ? 0 : (int)Math.Round(xres[0].ToDouble()), raster));
+                    Page page = new Page(w, h, depth, xres == null ? 0 : (int)Math.Round(xres[0].ToDouble()), raster);
+                    page.Tags = Tags(tif);
+                    pages.Add(page);
                 } while (tif.ReadDirectory());
             }
             return pages;
         }
 
+        /// <summary>Every tag the current directory holds.</summary>
+        private static List<ImageAttribute> Tags(Tiff tif)
+        {
+            var tags = new List<ImageAttribute>();
+            foreach (TiffTag tag in Enum.GetValues(typeof(TiffTag)))
+            {
+                TiffFieldInfo info = tif.FindFieldInfo(tag, TiffType.ANY);
+                FieldValue[] v = info == null || (int)tag >= 65000 ? null : tif.GetField(tag);
+                if (v == null || v.Length == 0 || tags.Exists(t => t.Name == tag.ToString())) continue;
+                tagDataType type;
+                switch (info.Type)
+                {
+                    case TiffType.ASCII: type = tagDataType.String; break;
+                    case TiffType.SHORT: case TiffType.SSHORT: type = tagDataType.Int16; break;
+                    case TiffType.LONG: case TiffType.SLONG: case TiffType.IFD: type = tagDataType.Int32; break;
+                    case TiffType.RATIONAL: case TiffType.SRATIONAL: type = tagDataType.Rational; break;
+                    case TiffType.FLOAT: type = tagDataType.Float; break;
+                    case TiffType.DOUBLE: type = tagDataType.Double; break;
+                    default: type = tagDataType.Binary; break;
+                }
+                bool array = v.Length > 1 || v[0].Value is Array && !(v[0].Value is string);
+                object value = type == tagDataType.String ? v[0].ToString() : v[v.Length - 1].Value;
+                tags.Add(new ImageAttribute(tag.ToString(), type, value, array ? ImageAttribute.DataArray : 0));
+            }
+            return tags;
+        }
+
         /// <summary>Writes the pages to a new file, or adds them to the file when append is set.</summary>
-        public static void Write(string path, IEnumerable<Page> pages, enumCompression compression, bool append)
+        public static void Write(string path, IEnumerable<Page> pages, enumCompression compression, bool append, IEnumerable<ImageAttribute> attributes = null)
         {
             using (Tiff tif = Tiff.Open(path, append && System.IO.File.Exists(path) ? "a" : "w"))
             {
@@ -46,6 +75,12 @@ namespace Stubs
                 foreach (Page page in pages)
                 {
                     WritePage(tif, page, compression);
+                    foreach (ImageAttribute a in attributes ?? new ImageAttribute[0])
+                    {
+                        TiffTag tag;
+                        if (a.Type == tagDataType.String && Enum.TryParse(a.Name, out tag) && tif.GetField(tag) == null)
+                            tif.SetField(tag, Convert.ToString(a.Value));
+                    }
                     tif.WriteDirectory();
                 }
             }

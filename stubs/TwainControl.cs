@@ -260,7 +260,9 @@ namespace Stubs
                 IFrame f = value is ILayout ? ((ILayout)value).Frame : value as IFrame;
                 if (f == null) return false;
                 double k = PerInch;
-                var r = RectangleF.FromLTRB((float)(f.Left / k), (float)(f.Top / k), (float)(f.Right / k), (float)(f.Bottom / k));
+                // A Right or Bottom left at 0 keeps the current frame's edge.
+                float right = f.Right == 0 ? frame.Right : (float)(f.Right / k), bottom = f.Bottom == 0 ? frame.Bottom : (float)(f.Bottom / k);
+                var r = RectangleF.FromLTRB((float)(f.Left / k), (float)(f.Top / k), right, bottom);
                 if (r.Left < 0 || r.Top < 0 || r.Width <= 0 || r.Height <= 0 || r.Right > width + 0.01 || r.Bottom > height + 0.01)
                     return false;
                 frame = r;

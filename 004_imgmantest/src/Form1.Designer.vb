@@ -346,7 +346,7 @@ Partial Class Form1
         '
         Me.IM.Dock = System.Windows.Forms.DockStyle.Fill
         Me.IM.Name = "IM"
-        Me.IM.OcxState = CType(resources.GetObject("IM.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.IM.OcxState = CType(resources.GetObject("IM.OcxState"), AxIMActX8.AxImageControl.State)
         Me.IM.Size = New System.Drawing.Size(560, 501)
         Me.IM.TabIndex = 0
         '
@@ -355,7 +355,7 @@ Partial Class Form1
         Me.IMTwain.Enabled = True
         Me.IMTwain.Location = New System.Drawing.Point(336, 392)
         Me.IMTwain.Name = "IMTwain"
-        Me.IMTwain.OcxState = CType(resources.GetObject("IMTwain.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.IMTwain.OcxState = CType(resources.GetObject("IMTwain.OcxState"), AxImTwain80.AxImTwain.State)
         Me.IMTwain.Size = New System.Drawing.Size(32, 32)
         Me.IMTwain.TabIndex = 1
         '

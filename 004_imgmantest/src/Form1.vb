@@ -487,7 +487,7 @@ ErrOpenHandler:
         frm.ShowDialog()
     End Sub
 
-    Private Sub IM_PaintEvent(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IM_PaintEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IM.PaintEvent
         UpdateCaption()
     End Sub
 

@@ -1,20 +1,41 @@
 ''' <summary>
-''' Answers the modal dialog that a job opens, from a timer on the UI thread, since the dialog
-''' blocks the test's own thread until it closes.
+''' Helpers shared by the VB test projects. A modal dialog that a job opens blocks the test's own
+''' thread, so it is answered from a timer on the UI thread, one queued reply for each dialog.
 ''' </summary>
 Module Dialogs
+    Private ReadOnly replies As New Queue(Of Action(Of Form))
+    Private answered As Form
+    Private WithEvents ticker As New Timer With {.Interval = 100}
+
     Public Sub Answer(ByVal reply As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       t.Stop()
-                                       reply(f)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
+        replies.Enqueue(reply)
+        ticker.Start()
+    End Sub
+
+    Private Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
+        For Each f As Form In Application.OpenForms
+            If f.Modal AndAlso f.Visible AndAlso f IsNot answered Then
+                answered = f
+                Dim reply As Action(Of Form) = replies.Dequeue()
+                If replies.Count = 0 Then ticker.Stop()
+                reply(f)
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Drops the replies that no dialog took.</summary>
+    Public Sub ClearReplies()
+        replies.Clear()
+        ticker.Stop()
+    End Sub
+
+    ''' <summary>Presses the dialog's button with this text.</summary>
+    Public Sub Press(ByVal text As String, Optional ByVal seen As Action(Of Form) = Nothing)
+        Answer(Sub(f)
+                   If seen IsNot Nothing Then seen(f)
+                   Find(Of Button)(f, Function(b) b.Text.Replace("&", "") = text).PerformClick()
+               End Sub)
     End Sub
 
     ''' <summary>Types a name into the file dialog and presses its Open or Save button.</summary>
@@ -25,6 +46,11 @@ Module Dialogs
                End Sub)
     End Sub
 
+    ''' <summary>The text of a message box.</summary>
+    Public Function MessageText(ByVal f As Form) As String
+        Return CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+    End Function
+
     Public Function Find(Of T As Control)(ByVal parent As Control, ByVal match As Func(Of T, Boolean)) As T
         For Each c As Control In parent.Controls
             If TypeOf c Is T AndAlso match(CType(c, T)) Then Return CType(c, T)
@@ -34,7 +60,7 @@ Module Dialogs
         Return Nothing
     End Function
 
-    ''' <summary>A multi-page TIFF of solid colours, the test's input.</summary>
+    ''' <summary>A TIFF with a page of each colour, the test's input.</summary>
     Public Function MakeTiff(ByVal ParamArray colors As Color()) As String
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".tif")
         Dim pages As New List(Of Stubs.Page)
@@ -47,5 +73,14 @@ Module Dialogs
         Next
         Stubs.TiffCodec.Write(path, pages, IMActX8.enumCompression.LZW, False)
         Return path
+    End Function
+
+    ''' <summary>The colour that the control hosted in an Ax wrapper shows at a point.</summary>
+    Public Function Shown(ByVal host As Control, ByVal x As Integer, ByVal y As Integer) As Color
+        Dim control As Control = host.Controls(0)
+        Using b As New Bitmap(control.Width, control.Height)
+            control.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+            Return b.GetPixel(x, y)
+        End Using
     End Function
 End Module

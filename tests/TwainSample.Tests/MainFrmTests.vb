@@ -34,12 +34,12 @@ Public Class MainFrmTests
             f.mnuFileOpen.PerformClick()
             f.mnuPageNext.PerformClick()
             Assert.Equal("Page 2 of 3", f.Text)
-            Assert.Equal(Color.Lime.ToArgb(), Shown(f).ToArgb())
+            Assert.Equal(Color.Lime.ToArgb(), Shown(f.ImgMan, 5, 5).ToArgb())
             f.mnuPageLast.PerformClick()
             Assert.Equal("Page 3 of 3", f.Text)
             f.mnuPageNext.PerformClick()
             Assert.Equal("Page 1 of 3", f.Text)
-            Assert.Equal(Color.Red.ToArgb(), Shown(f).ToArgb())
+            Assert.Equal(Color.Red.ToArgb(), Shown(f.ImgMan, 5, 5).ToArgb())
             f.mnuPagePrevious.PerformClick()
             Assert.Equal("Page 3 of 3", f.Text)
             f.mnuPagePrevious.PerformClick()
@@ -48,15 +48,6 @@ Public Class MainFrmTests
             Assert.Equal("Page 1 of 3", f.Text)
         End Using
     End Sub
-
-    ''' <summary>The colour the image control shows near its top left corner.</summary>
-    Private Function Shown(ByVal f As MainFrm) As Color
-        Dim control As Control = f.ImgMan.Controls(0)
-        Using b As New Bitmap(control.Width, control.Height)
-            control.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
-            Return b.GetPixel(5, 5)
-        End Using
-    End Function
 
     <Fact>
     Public Sub FileSaveWritesTheChosenFormat()
