@@ -18,7 +18,8 @@ Module Dialogs
                 answered = f
                 Dim reply As Action(Of Form) = replies.Dequeue()
                 If replies.Count = 0 Then ticker.Stop()
-                reply(f)
+                ' Run after the tick, so that the timer still ticks for a dialog the reply opens.
+                f.BeginInvoke(reply, f)
                 Exit For
             End If
         Next
