@@ -166,7 +166,7 @@ namespace IM8_Twain_CSharp
 			// 
 			this.im1.Dock = System.Windows.Forms.DockStyle.Fill;
 			this.im1.Name = "im1";
-			this.im1.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("im1.OcxState")));
+			this.im1.OcxState = ((AxIMActX8.AxImageControl.State)(resources.GetObject("im1.OcxState")));
 			this.im1.Size = new System.Drawing.Size(400, 381);
 			this.im1.TabIndex = 0;
 			// 
@@ -175,7 +175,7 @@ namespace IM8_Twain_CSharp
 			this.imtwain.Enabled = true;
 			this.imtwain.Location = new System.Drawing.Point(320, 304);
 			this.imtwain.Name = "imtwain";
-			this.imtwain.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("imtwain.OcxState")));
+			this.imtwain.OcxState = ((AxImTwain80.AxImTwain.State)(resources.GetObject("imtwain.OcxState")));
 			this.imtwain.Size = new System.Drawing.Size(32, 32);
 			this.imtwain.TabIndex = 1;
 			// 

@@ -25,6 +25,17 @@ Module Dialogs
         Next
     End Sub
 
+    ''' <summary>Shows the form and waits until the window manager has made it the active form, as a user's click does.</summary>
+    Public Sub ShowActive(ByVal f As Form)
+        f.Show()
+        f.Activate()
+        Dim until As Date = Date.Now.AddSeconds(5)
+        Do While Form.ActiveForm IsNot f AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     ''' <summary>Drops the replies that no dialog took.</summary>
     Public Sub ClearReplies()
         replies.Clear()

@@ -72,9 +72,7 @@ Public Class MainFrmTests
     <Fact>
     Public Sub FileExitClosesTheWindow()
         Dim f As New MainFrm()
-        f.Show()
-        f.Activate()
-        Application.DoEvents()
+        ShowActive(f)
         f.mnuFileExit.PerformClick()
         Assert.True(f.IsDisposed)
     End Sub

@@ -2,7 +2,7 @@ Public Class Form1Tests
     ''' <summary>Starts Form1 and opens a TIFF with a page of each colour, attributes not shown.</summary>
     Private Shared Function Opened(ByVal ParamArray colors As Color()) As Form1
         Dim f As New Form1()
-        f.Show()
+        ShowActive(f)
         f.MenuItem1.PerformClick()
         ChooseFile(MakeTiff(colors))
         f.mnuOpen.PerformClick()
