@@ -29,6 +29,13 @@ namespace Stubs
             }
         }
 
+        /// <summary>Puts a new item under a handle that is in the table.</summary>
+        public static void Set(int handle, object item)
+        {
+            Get(handle);
+            lock (items) items[handle] = item;
+        }
+
         public static void Free(int handle)
         {
             lock (items) items.Remove(handle);

@@ -34,6 +34,7 @@ namespace Stubs
         public ImageControl()
         {
             SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw, true);
+            // Its own colour, since the ambient one is read from the host, which asks this control.
             BackColor = SystemColors.Window;
         }
 
