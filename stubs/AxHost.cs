@@ -74,6 +74,8 @@ namespace System.Windows.Forms
                 control.Dock = DockStyle.Fill;
                 Controls.Add(control);
             }
+            else
+                Visible = false; // a control with no window shows nothing at run time
             AttachInterfaces();
             CreateSink();
         }

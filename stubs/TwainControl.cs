@@ -34,11 +34,11 @@ namespace Stubs
         public int MaxPages { get { return maxPages; } set { maxPages = value; Log("MaxPages " + value); } }
         public string DebugLogFile { get { return log; } set { log = value ?? ""; Log("DebugLogFile " + log); } }
         public bool Enabled { get; set; } = true;
-        public ISources Sources { get { return new SourceList(sources); } }
+        public ISources Sources { get { Log("Sources"); return new SourceList(sources); } }
 
         public IIdentity CurrentSource
         {
-            get { return current; }
+            get { Log("CurrentSource"); return current; }
             set
             {
                 current = sources.First(s => s.ProductName == value.ProductName);

@@ -1,20 +1,8 @@
 Imports BitMiracle.LibTiff.Classic
 
 Public Class AcquireTests
-    ''' <summary>Three pages for the scanner stand-in: half black, half white, the flatbed's size at 100 dpi.</summary>
     Shared Sub New()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-        Directory.CreateDirectory(folder)
-        For i As Integer = 1 To 3
-            Using b As New Bitmap(850, 1170)
-                Using g As Graphics = Graphics.FromImage(b)
-                    g.Clear(Color.White)
-                    g.FillRectangle(Brushes.DarkBlue, 0, 0, 425, 1170)
-                End Using
-                b.Save(Path.Combine(folder, "page" & i & ".png"), Imaging.ImageFormat.Png)
-            End Using
-        Next
-        Environment.SetEnvironmentVariable("SCANNER_PAGES", folder)
+        ScannerPages(Color.DarkBlue, Color.DarkBlue, Color.DarkBlue)
     End Sub
 
     Private ReadOnly scanFile As String = AppDomain.CurrentDomain.BaseDirectory & "multi.tif"

@@ -87,6 +87,21 @@ Module Dialogs
         Return path
     End Function
 
+    ''' <summary>Points the scanner stand-in at a folder of one-colour pages, the flatbed's size at 100 dpi.</summary>
+    Public Sub ScannerPages(ByVal ParamArray colors As Color())
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())
+        IO.Directory.CreateDirectory(folder)
+        For i As Integer = 0 To colors.Length - 1
+            Using b As New Bitmap(850, 1170)
+                Using g As Graphics = Graphics.FromImage(b)
+                    g.Clear(colors(i))
+                End Using
+                b.Save(IO.Path.Combine(folder, "page" & i & ".png"), Imaging.ImageFormat.Png)
+            End Using
+        Next
+        Environment.SetEnvironmentVariable("SCANNER_PAGES", folder)
+    End Sub
+
     ''' <summary>The colour that the control hosted in an Ax wrapper shows at a point.</summary>
     Public Function Shown(ByVal host As Control, ByVal x As Integer, ByVal y As Integer) As Color
         Dim control As Control = host.Controls(0)

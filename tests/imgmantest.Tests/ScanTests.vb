@@ -1,18 +1,6 @@
 Public Class ScanTests
-    ''' <summary>Three pages for the scanner stand-in, each one colour, the flatbed's size at 100 dpi.</summary>
     Shared Sub New()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-        Directory.CreateDirectory(folder)
-        Dim colors As Color() = {Color.Red, Color.Lime, Color.Blue}
-        For i As Integer = 0 To 2
-            Using b As New Bitmap(850, 1170)
-                Using g As Graphics = Graphics.FromImage(b)
-                    g.Clear(colors(i))
-                End Using
-                b.Save(Path.Combine(folder, "page" & i & ".png"), Imaging.ImageFormat.Png)
-            End Using
-        Next
-        Environment.SetEnvironmentVariable("SCANNER_PAGES", folder)
+        ScannerPages(Color.Red, Color.Lime, Color.Blue)
     End Sub
 
     Private Shared Function Started() As Form1
