@@ -102,7 +102,7 @@ ErrOpenHandler:
 
     Private Sub mnuMaintainAspect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMaintainAspect.Click
         ' The values 1 and 2 go with the Maintain Aspect and Stretch menu items. 0 is the same
-        ' AutoScaleOff used in mnuNoScale_Click.
+        ' NoScale used in mnuNoScale_Click.
         IM.AutoScale = 1
         IM.RePaint()
 
