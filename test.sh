@@ -4,7 +4,7 @@
 set -u
 cd "$(dirname "$0")"
 dotnet build Controls.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe 2>/dev/null)
+runner=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 passed=0; failed=0
 for dll in $(ls tests/*/bin/Debug/net48/*Tests.dll 2>/dev/null); do
   out=$(mono "$runner" "$dll" -noshadow -parallel none 2>&1)
