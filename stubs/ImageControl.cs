@@ -67,14 +67,7 @@ namespace Stubs
 
         private void Load(string path)
         {
-            List<Page> loaded;
-            string ext = Path.GetExtension(path).ToLowerInvariant();
-            if (ext == ".tif" || ext == ".tiff")
-                loaded = TiffCodec.Read(path);
-            else
-                using (Image image = Image.FromFile(path))
-                    loaded = new List<Page> { Page.FromBitmap((Bitmap)image, Image.GetPixelFormatSize(image.PixelFormat)) };
-            pages = loaded;
+            pages = Page.Read(path);
             pageNumber = 0;
             picture = path;
             Changed();

@@ -78,7 +78,7 @@ namespace Stubs
                 return 0;
             string folder = Environment.GetEnvironmentVariable("SCANNER_PAGES");
             string[] files = string.IsNullOrEmpty(folder) || !Directory.Exists(folder) ? new string[0]
-                : Directory.GetFiles(folder).Where(f => ".tif.tiff.bmp.png.jpg.jpeg.gif".Contains(Path.GetExtension(f).ToLowerInvariant())).OrderBy(f => f).ToArray();
+                : Directory.GetFiles(folder).Where(f => Page.Extensions.Contains(Path.GetExtension(f).ToLowerInvariant())).OrderBy(f => f).ToArray();
             if (scanned >= files.Length || (maxPages >= 0 && scanned >= maxPages))
                 return 0;
             Page page = current.Scan(files[scanned++]);
@@ -303,13 +303,7 @@ namespace Stubs
         /// </summary>
         public Page Scan(string file)
         {
-            string ext = Path.GetExtension(file).ToLowerInvariant();
-            Page source;
-            if (ext == ".tif" || ext == ".tiff")
-                source = TiffCodec.Read(file)[0];
-            else
-                using (Image image = Image.FromFile(file))
-                    source = Page.FromBitmap((Bitmap)image, 24);
+            Page source = Page.Read(file)[0];
             double xres = Convert.ToDouble(Value(Capabilities.X_Resolution));
             double yres = Convert.ToDouble(Value(Capabilities.Y_Resolution));
             int w = Math.Max(1, (int)Math.Round(frame.Width * xres)), h = Math.Max(1, (int)Math.Round(frame.Height * yres));

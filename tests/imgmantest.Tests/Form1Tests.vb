@@ -1,10 +1,15 @@
 Public Class Form1Tests
     ''' <summary>Starts Form1 and opens a TIFF with a page of each colour, attributes not shown.</summary>
     Private Shared Function Opened(ByVal ParamArray colors As Color()) As Form1
+        Return Opened(MakeTiff(colors))
+    End Function
+
+    ''' <summary>Starts Form1 and opens the file, attributes not shown.</summary>
+    Friend Shared Function Opened(ByVal file As String) As Form1
         Dim f As New Form1()
         ShowActive(f)
         f.MenuItem1.PerformClick()
-        ChooseFile(MakeTiff(colors))
+        ChooseFile(file)
         f.mnuOpen.PerformClick()
         Return f
     End Function

@@ -1,13 +1,4 @@
 Public Class ScaleTests
-    Private Shared Function Opened(ByVal file As String) As Form1
-        Dim f As New Form1()
-        f.Show()
-        f.MenuItem1.PerformClick()
-        ChooseFile(file)
-        f.mnuOpen.PerformClick()
-        Return f
-    End Function
-
     ''' <summary>Answers the Scale dialog that the next Scale click opens.</summary>
     Private Shared Sub InScale(ByVal work As Action(Of frmScale))
         Answer(Sub(d) work(CType(d, frmScale)))
@@ -15,7 +6,7 @@ Public Class ScaleTests
 
     <Fact>
     Public Sub OkScalesKeepingTheAspect()
-        Using f As Form1 = Opened(MakeTiff(Color.Red))
+        Using f As Form1 = Form1Tests.Opened(MakeTiff(Color.Red))
             InScale(Sub(d)
                         d.tbWidth.Text = "40"
                         Assert.Equal("30", d.tbHeight.Text)
@@ -28,7 +19,7 @@ Public Class ScaleTests
 
     <Fact>
     Public Sub InitialSizeAndCancelLeaveTheImage()
-        Using f As Form1 = Opened(MakeTiff(Color.Red))
+        Using f As Form1 = Form1Tests.Opened(MakeTiff(Color.Red))
             InScale(Sub(d)
                         d.chbMaintainAspect.Checked = False
                         d.tbWidth.Text = "20"
@@ -46,7 +37,7 @@ Public Class ScaleTests
 
     <Fact>
     Public Sub NonNumericInputIsReported()
-        Using f As Form1 = Opened(MakeTiff(Color.Red))
+        Using f As Form1 = Form1Tests.Opened(MakeTiff(Color.Red))
             Dim message As String = Nothing
             InScale(Sub(d)
                         d.chbMaintainAspect.Checked = False
@@ -73,7 +64,7 @@ Public Class ScaleTests
 
     <Fact>
     Public Sub TheChosenMethodDecidesWhichPixelsStay()
-        Using f As Form1 = Opened(Stripes())
+        Using f As Form1 = Form1Tests.Opened(Stripes())
             InScale(Sub(d)
                         Assert.True(d.rbScale1.Enabled)
                         d.rbScale1.Checked = True
