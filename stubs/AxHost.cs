@@ -123,6 +123,14 @@ namespace System.Windows.Forms
 
         protected object GetOcx() { return ocx; }
 
+        /// <summary>Hands the focus on to the hosted control's window, as an ActiveX container does.</summary>
+        protected override void OnGotFocus(EventArgs e)
+        {
+            base.OnGotFocus(e);
+            Control control = ocx as Control;
+            if (control != null && control.CanFocus) control.Focus();
+        }
+
         protected bool PropsValid() { return ocx != null; }
 
         protected virtual void AttachInterfaces() { }

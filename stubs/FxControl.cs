@@ -75,6 +75,7 @@ namespace Stubs
         public void MoveImage(int nIndex, int nPlace)
         {
             Entry e = list[nIndex];
+            if (nPlace < 0 || nPlace >= list.Count) throw new ArgumentOutOfRangeException("nPlace");
             list.RemoveAt(nIndex);
             list.Insert(nPlace, e);
         }
@@ -98,16 +99,19 @@ namespace Stubs
 
         public void LoadList(ref string szFilename)
         {
-            list.Clear();
+            var loaded = new List<Entry>();
             foreach (string line in File.ReadAllLines(szFilename).Where(l => l.Trim() != ""))
             {
                 string[] f = line.Split('\t');
-                list.Add(new Entry
+                loaded.Add(new Entry
                 {
                     Image = f[0], Effect = (EFFECTS)int.Parse(f[1]), Direction = (EFFECT_DIRECTIONS)int.Parse(f[2]),
                     Modifier = (EFFECT_MODIFIERS)int.Parse(f[3]), Step1 = short.Parse(f[4]), Step2 = short.Parse(f[5]), Delay = int.Parse(f[6])
                 });
             }
+            // Replaced only once the whole file is read, so a failed load leaves the list as it was.
+            list.Clear();
+            list.AddRange(loaded);
         }
 
         /// <summary>Plays from the index: each image waits its own delay, or GlobalDelay when it has none.</summary>

@@ -21,6 +21,7 @@ namespace Stubs
                     int h = tif.GetField(TiffTag.IMAGELENGTH)[0].ToInt();
                     FieldValue[] bps = tif.GetFieldDefaulted(TiffTag.BITSPERSAMPLE);
                     FieldValue[] spp = tif.GetFieldDefaulted(TiffTag.SAMPLESPERPIXEL);
+                    FieldValue[] extra = tif.GetFieldDefaulted(TiffTag.EXTRASAMPLES);
                     FieldValue[] xres = tif.GetField(TiffTag.XRESOLUTION);
                     int[] raster = new int[w * h];
                     if (!tif.ReadRGBAImageOriented(w, h, raster, Orientation.TOPLEFT))
@@ -30,7 +31,8 @@ namespace Stubs
                         int p = raster[i];
                         raster[i] = unchecked((int)0xFF000000) | Tiff.GetR(p) << 16 | Tiff.GetG(p) << 8 | Tiff.GetB(p);
                     }
-                    int depth = bps[0].ToInt() * spp[0].ToInt();
+                    // Colour samples only: an extra (alpha) sample is not colour.
+                    int depth = bps[0].ToInt() * (spp[0].ToInt() - (extra == null ? 0 : extra[0].ToInt()));
                     Page page = new Page(w, h, depth, xres == null ? 0 : (int)Math.Round(xres[0].ToDouble()), raster);
                     page.Tags = Tags(tif);
                     pages.Add(page);
@@ -90,14 +92,16 @@ namespace Stubs
         {
             int bits = page.Depth >= 24 ? 8 : page.Depth;
             int samples = page.Depth >= 24 ? 3 : 1;
+            // Black and white pages are bilevel; other 2-colour pages keep their colours in a palette.
+            bool bilevel = bits == 1 && Array.TrueForAll(page.Palette(), p => (p & 0xFFFFFF) == 0 || (p & 0xFFFFFF) == 0xFFFFFF);
             Compression c = Compression.LZW;
             switch (compression)
             {
                 case enumCompression.None: c = Compression.NONE; break;
                 case enumCompression.Packbits: c = Compression.PACKBITS; break;
-                case enumCompression.Huffman: c = bits == 1 ? Compression.CCITTRLE : c; break;
-                case enumCompression.Group3: c = bits == 1 ? Compression.CCITTFAX3 : c; break;
-                case enumCompression.Group4: c = bits == 1 ? Compression.CCITTFAX4 : c; break;
+                case enumCompression.Huffman: c = bilevel ? Compression.CCITTRLE : c; break;
+                case enumCompression.Group3: c = bilevel ? Compression.CCITTFAX3 : c; break;
+                case enumCompression.Group4: c = bilevel ? Compression.CCITTFAX4 : c; break;
             }
             tif.SetField(TiffTag.IMAGEWIDTH, page.Width);
             tif.SetField(TiffTag.IMAGELENGTH, page.Height);
@@ -115,7 +119,7 @@ namespace Stubs
             int[] palette = null;
             if (samples == 3)
                 tif.SetField(TiffTag.PHOTOMETRIC, Photometric.RGB);
-            else if (bits == 1)
+            else if (bilevel)
                 tif.SetField(TiffTag.PHOTOMETRIC, Photometric.MINISWHITE);
             else
             {
@@ -143,7 +147,7 @@ namespace Stubs
                     {
                         row[x * 3] = (byte)(p >> 16); row[x * 3 + 1] = (byte)(p >> 8); row[x * 3 + 2] = (byte)p;
                     }
-                    else if (bits == 1)
+                    else if (bilevel)
                     {
                         if (Page.Luma(p) < 128) row[x / 8] |= (byte)(0x80 >> (x % 8));
                     }

@@ -86,8 +86,11 @@ namespace Stubs
             return HandleTable.Add(page.ToDib());
         }
 
+        /// <summary>Ends the session: the next one starts from the source's own defaults and first page.</summary>
         public void CloseSource()
         {
+            int i = sources.IndexOf(current);
+            sources[i] = current = i == 0 ? Source.Flatbed() : Source.Feeder();
             scanned = 0;
             Log("CloseSource");
         }
@@ -271,21 +274,28 @@ namespace Stubs
             Capability c;
             if (!table.TryGetValue(cap, out c)) return false;
             object v;
-            if (c.Type == DataTypes.Bool)
-                v = Convert.ToBoolean(value);
-            else if (c.IsRange)
+            try
             {
-                double d = Convert.ToDouble(value);
-                if (d < c.Min || d > c.Max) return false;
-                v = d;
+                if (c.Type == DataTypes.Bool)
+                    v = Convert.ToBoolean(value);
+                else if (c.IsRange)
+                {
+                    double d = Convert.ToDouble(value);
+                    if (d < c.Min || d > c.Max) return false;
+                    v = d;
+                }
+                else if (c.Allowed != null)
+                {
+                    v = c.Allowed.FirstOrDefault(a => Same(a, value));
+                    if (v == null) return false;
+                }
+                else
+                    v = c.Value is double ? (object)Convert.ToDouble(value) : Convert.ToInt32(value);
             }
-            else if (c.Allowed != null)
+            catch (Exception e) when (e is FormatException || e is InvalidCastException || e is OverflowException)
             {
-                v = c.Allowed.FirstOrDefault(a => Same(a, value));
-                if (v == null) return false;
+                return false; // a value that can't be converted to the capability's type is refused
             }
-            else
-                v = c.Value is double ? (object)Convert.ToDouble(value) : Convert.ToInt32(value);
             if (cap == Capabilities.Custom_Paper_Size)
             {
                 SizeF paper = (PaperSizes)Convert.ToInt32(v) == PaperSizes.US_Legal ? new SizeF(8.5f, 14f)

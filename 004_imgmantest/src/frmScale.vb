@@ -116,7 +116,7 @@ Public Class frmScale
         If chbMaintainAspect.CheckState <> CheckState.Checked Then
             GoTo BypassCode
         Else
-            If tbHeight.Text = CType(Me.ActiveControl, Object).ToString Then
+            If Me.ActiveControl Is tbHeight Then
                 strHeight = tbHeight.Text
                 If IsNumeric(strHeight) Then
                     height = CInt(strHeight)

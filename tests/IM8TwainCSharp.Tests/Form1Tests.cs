@@ -92,6 +92,19 @@ public class Form1Tests
     }
 
     [Fact]
+    public void ClosingTheSourceEndsTheSessionSoScanFullAfterAPortionGivesTheWholePage()
+    {
+        using (Form1 f = Started())
+        {
+            Click(f, "mnuScanPortion");
+            Press("OK");
+            Press("Scan");
+            Click(f, "mnuScanFull");
+            Assert.Equal(new Size(850, 1170), new Size(Image(f).ImageWidth, Image(f).ImageHeight));
+        }
+    }
+
+    [Fact]
     public void SaveAsWritesTheImageWithItsAttributes()
     {
         using (Form1 f = Started())

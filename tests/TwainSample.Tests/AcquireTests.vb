@@ -101,6 +101,17 @@ Public Class AcquireTests
     End Sub
 
     <Fact>
+    Public Sub AValueTheSourceCantConvertIsRefusedAndTheScanGoesOn()
+        Using f As New MainFrm(), a As Acquire = OpenAcquire(f)
+            a.TreeView.SelectedNode = Node(a, "Contrast:")
+            a.TextBox.Text = "abc"
+            a.btnScan.PerformClick()
+            Assert.Contains("NegotiateCapability Contrast abc refused", File.ReadAllText(logFile))
+            Assert.Equal(3, f.ImgMan.Pages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A4PaperIsSentInCentimetres()
         Using f As New MainFrm(), a As Acquire = OpenAcquire(f)
             Choose(a, "Paper Size:", "A4 Letter")

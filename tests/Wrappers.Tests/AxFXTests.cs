@@ -47,6 +47,18 @@ public class AxFXTests
     }
 
     [Fact]
+    public void AFailedMoveOrLoadLeavesTheListAsItWas()
+    {
+        string[] images = Images(Color.Red, Color.Lime, Color.Blue);
+        AxFX fx = Hosted(new AxFX());
+        foreach (string image in images) fx.AddImage(image);
+        Assert.Throws<ArgumentOutOfRangeException>(() => fx.MoveImage(0, 50));
+        string missing = images[0] + ".missing.lst";
+        Assert.Throws<FileNotFoundException>(() => fx.LoadList(ref missing));
+        Assert.Equal(images, new[] { fx.get_Image(0), fx.get_Image(1), fx.get_Image(2) });
+    }
+
+    [Fact]
     public void SavesAndLoadsTheListRelativeToBaseDir()
     {
         string[] images = Images(Color.Red, Color.Blue);

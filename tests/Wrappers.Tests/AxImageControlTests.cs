@@ -46,4 +46,17 @@ public class AxImageControlTests
         Assert.Equal(new[] { "Click", "DblClick", "MouseDown 2 3,4", "MouseMove 5", "MouseUp 2", "KeyDown 65", "KeyPress 97", "KeyUp 65" },
             seen.FindAll(s => s != "Paint" && !s.StartsWith("Status")));
     }
+
+    [Fact]
+    public void TheHostHandsItsFocusToTheControlSoKeysReachTheCaller()
+    {
+        AxImageControl image = Hosted(new AxImageControl());
+        var seen = new List<string>();
+        image.KeyDownEvent += (s, e) => seen.Add("KeyDown " + e.keyCode);
+        image.KeyPressEvent += (s, e) => seen.Add("KeyPress " + e.keyAscii);
+        image.Focus();
+        SendKeys.SendWait("a");
+        Application.DoEvents();
+        Assert.Equal(new[] { "KeyDown 65", "KeyPress 97" }, seen);
+    }
 }

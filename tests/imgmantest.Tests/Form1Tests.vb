@@ -73,6 +73,54 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ''' <summary>Adds a 1-bit page of red and blue in a palette and a page of 8-bit grey with an alpha sample.</summary>
+    Private Shared Sub AddPaletteAndGreyAlphaPages(ByVal file As String)
+        Using t As Tiff = Tiff.Open(file, "a")
+            For Each grey As Boolean In {False, True}
+                t.SetField(TiffTag.IMAGEWIDTH, 16)
+                t.SetField(TiffTag.IMAGELENGTH, 1)
+                t.SetField(TiffTag.BITSPERSAMPLE, If(grey, 8, 1))
+                t.SetField(TiffTag.SAMPLESPERPIXEL, If(grey, 2, 1))
+                t.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG)
+                Dim row(If(grey, 31, 1)) As Byte
+                If grey Then
+                    t.SetField(TiffTag.PHOTOMETRIC, Photometric.MINISBLACK)
+                    t.SetField(TiffTag.EXTRASAMPLES, 1, New Short() {ExtraSample.UNASSALPHA})
+                    For x As Integer = 0 To 15
+                        row(2 * x) = CByte(x * 16)
+                        row(2 * x + 1) = 255
+                    Next
+                Else
+                    t.SetField(TiffTag.PHOTOMETRIC, Photometric.PALETTE)
+                    t.SetField(TiffTag.COLORMAP, New Short() {-1, 0}, New Short() {0, 0}, New Short() {0, -1})
+                    row(0) = &H55
+                    row(1) = &HF
+                End If
+                t.WriteScanline(row, 0)
+                t.WriteDirectory()
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GreyWithAlphaHas256ColoursAndEveryPageSavesBackIntact()
+        Dim file As String = MakeTiff(Color.Red)
+        AddPaletteAndGreyAlphaPages(file)
+        Dim before As List(Of Stubs.Page) = Stubs.TiffCodec.Read(file)
+        Using f As Form1 = Opened(file)
+            f.mnuNextPage.PerformClick()
+            f.mnuNextPage.PerformClick()
+            Assert.Contains(" 256-colors, 16w x 1h Page 3 of 3", f.Text)
+            Press("Yes")
+            f.mnuSave.PerformClick()
+        End Using
+        Dim after As List(Of Stubs.Page) = Stubs.TiffCodec.Read(file)
+        Assert.Equal({24, 1, 8}, after.Select(Function(p) p.Depth))
+        For i As Integer = 0 To 2
+            Assert.Equal(before(i).Pixels, after(i).Pixels)
+        Next
+    End Sub
+
     <Fact>
     Public Sub SaveAsWritesTheChosenFile()
         Using f As Form1 = Opened(Color.Red)

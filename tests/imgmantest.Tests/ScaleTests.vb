@@ -18,6 +18,22 @@ Public Class ScaleTests
     End Sub
 
     <Fact>
+    Public Sub TypingAHeightWithTheAspectKeptSetsTheWidth()
+        Using f As Form1 = Form1Tests.Opened(MakeTiff(Color.Red))
+            Dim width As String = Nothing
+            InScale(Sub(d)
+                        d.ActiveControl = d.tbHeight
+                        d.tbHeight.Text = "45"
+                        width = d.tbWidth.Text
+                        d.cbOK.PerformClick()
+                    End Sub)
+            f.mnuScale.PerformClick()
+            Assert.Equal("60", width)
+            Assert.Equal(New Size(60, 45), New Size(f.IM.ImageWidth, f.IM.ImageHeight))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InitialSizeAndCancelLeaveTheImage()
         Using f As Form1 = Form1Tests.Opened(MakeTiff(Color.Red))
             InScale(Sub(d)
