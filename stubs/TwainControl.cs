@@ -17,7 +17,9 @@ namespace Stubs
     [Guid("4B07BFC7-D255-49CB-B14D-11FEA9F617B4")]
     public class TwainControl : IImTwain
     {
-        private readonly List<Source> sources = new List<Source> { Source.Flatbed(), Source.Feeder() };
+        /// <summary>Each source as it starts a session, with its own defaults.</summary>
+        private static readonly Func<Source>[] defaults = { Source.Flatbed, Source.Feeder };
+        private readonly List<Source> sources = defaults.Select(make => make()).ToList();
         private Source current;
         private string log = "";
         private int maxPages = -1, scanned;
@@ -90,7 +92,7 @@ namespace Stubs
         public void CloseSource()
         {
             int i = sources.IndexOf(current);
-            sources[i] = current = i == 0 ? Source.Flatbed() : Source.Feeder();
+            sources[i] = current = defaults[i]();
             scanned = 0;
             Log("CloseSource");
         }
