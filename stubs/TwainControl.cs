@@ -193,7 +193,7 @@ namespace Stubs
         public static Source Feeder()
         {
             Source s = new Source("Sheet Feeder", 8.5, 14);
-            s.Enum(Capabilities.Custom_Paper_Size, DataTypes.UINT16, (int)PaperSizes.US_Letter, (int)PaperSizes.US_Letter, (int)PaperSizes.US_Legal, (int)PaperSizes.A4_Letter);
+            s.Enum(Capabilities.Custom_Paper_Size, DataTypes.UINT16, (int)PaperSizes.US_Legal, (int)PaperSizes.US_Letter, (int)PaperSizes.US_Legal, (int)PaperSizes.A4_Letter);
             s.Enum(Capabilities.Duplex, DataTypes.UINT16, (int)Duplex_Options.One_Pass, (int)Duplex_Options.One_Pass);
             s.One(Capabilities.Duplex_Enabled, DataTypes.Bool, false);
             s.One(Capabilities.Feeder_Enabled, DataTypes.Bool, true);

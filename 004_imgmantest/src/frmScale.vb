@@ -135,7 +135,7 @@ BypassCode:
 
         On Error GoTo BypassCode
 
-        If chbMaintainAspect.CheckState <> CheckState.Checked Then
+        If chbMaintainAspect.CheckState <> CheckState.Checked Or Me.ActiveControl Is tbHeight Then
             GoTo BypassCode
         Else
             strWidth = tbWidth.Text

@@ -56,9 +56,18 @@ Public Class AcquireTests
         Using f As New MainFrm(), a As Acquire = OpenAcquire(f)
             Choose(a, "Scanner:", "Sheet Feeder")
             Assert.NotNull(Node(a, "Scanner:  Sheet Feeder"))
-            Assert.NotNull(Node(a, "Custom Paper Size:  US Letter"))
             Assert.NotNull(Node(a, "Duplex Enabled:  OFF"))
             Assert.Null(Node(a, "Paper Size:"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheFeedersPaperSizeIsTheSizeItScans()
+        Using f As New MainFrm(), a As Acquire = OpenAcquire(f)
+            Choose(a, "Scanner:", "Sheet Feeder")
+            Assert.NotNull(Node(a, "Custom Paper Size:  US Legal"))
+            a.btnScan.PerformClick()
+            Assert.Equal(New Size(850, 1400), New Size(f.ImgMan.ImageWidth, f.ImgMan.ImageHeight))
         End Using
     End Sub
 

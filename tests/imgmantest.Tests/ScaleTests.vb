@@ -18,18 +18,19 @@ Public Class ScaleTests
     End Sub
 
     <Fact>
-    Public Sub TypingAHeightWithTheAspectKeptSetsTheWidth()
+    Public Sub TypingAHeightWithTheAspectKeptSetsTheWidthAndKeepsTheHeight()
         Using f As Form1 = Form1Tests.Opened(MakeTiff(Color.Red))
-            Dim width As String = Nothing
+            f.mnuRot90.PerformClick()
+            Dim typed As String = Nothing
             InScale(Sub(d)
                         d.ActiveControl = d.tbHeight
-                        d.tbHeight.Text = "45"
-                        width = d.tbWidth.Text
+                        d.tbHeight.Text = "50"
+                        typed = d.tbWidth.Text & "x" & d.tbHeight.Text
                         d.cbOK.PerformClick()
                     End Sub)
             f.mnuScale.PerformClick()
-            Assert.Equal("60", width)
-            Assert.Equal(New Size(60, 45), New Size(f.IM.ImageWidth, f.IM.ImageHeight))
+            Assert.Equal("38x50", typed)
+            Assert.Equal(New Size(38, 50), New Size(f.IM.ImageWidth, f.IM.ImageHeight))
         End Using
     End Sub
 
