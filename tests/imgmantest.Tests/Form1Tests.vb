@@ -11,6 +11,7 @@ Public Class Form1Tests
         f.MenuItem1.PerformClick()
         ChooseFile(file)
         f.mnuOpen.PerformClick()
+        ShowActive(f) ' the window manager hands the focus back after the file dialog, as a user's click would
         Return f
     End Function
 
