@@ -194,7 +194,7 @@ namespace Stubs
         {
             Source s = new Source("Sheet Feeder", 8.5, 14);
             s.Enum(Capabilities.Custom_Paper_Size, DataTypes.UINT16, (int)PaperSizes.US_Legal, (int)PaperSizes.US_Letter, (int)PaperSizes.US_Legal, (int)PaperSizes.A4_Letter);
-            s.Enum(Capabilities.Duplex, DataTypes.UINT16, (int)Duplex_Options.One_Pass, (int)Duplex_Options.One_Pass);
+            s.One(Capabilities.Duplex, DataTypes.UINT16, (int)Duplex_Options.One_Pass);
             s.One(Capabilities.Duplex_Enabled, DataTypes.Bool, false);
             s.One(Capabilities.Feeder_Enabled, DataTypes.Bool, true);
             s.One(Capabilities.Auto_Feed, DataTypes.Bool, true);
@@ -265,9 +265,7 @@ namespace Stubs
                 IFrame f = value is ILayout ? ((ILayout)value).Frame : value as IFrame;
                 if (f == null) return false;
                 double k = PerInch;
-                // A Right or Bottom left at 0 keeps the current frame's edge.
-                float right = f.Right == 0 ? frame.Right : (float)(f.Right / k), bottom = f.Bottom == 0 ? frame.Bottom : (float)(f.Bottom / k);
-                var r = RectangleF.FromLTRB((float)(f.Left / k), (float)(f.Top / k), right, bottom);
+                var r = RectangleF.FromLTRB((float)(f.Left / k), (float)(f.Top / k), (float)(f.Right / k), (float)(f.Bottom / k));
                 if (r.Left < 0 || r.Top < 0 || r.Width <= 0 || r.Height <= 0 || r.Right > width + 0.01 || r.Bottom > height + 0.01)
                     return false;
                 frame = r;

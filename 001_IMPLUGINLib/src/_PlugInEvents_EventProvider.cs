@@ -54,7 +54,7 @@ namespace IMPLUGINLib
 			{
 				// The count is read before removal, so a helperCount of 1 means the list has just
 				// become empty.
-				int helperCount = m_aEventSinkHelpers.Count;
+				int helperCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				// Loop on each helper in the list.
 				for ( int i = 0; i < helperCount; i++ )

@@ -92,7 +92,7 @@ namespace IMActX8
 			{
 				// n is read before RemoveAt shrinks the list. The break straight after the removal
 				// keeps the loop from using the stale count.
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -160,7 +160,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -215,7 +215,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -270,7 +270,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -325,7 +325,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -380,7 +380,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -435,7 +435,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -490,7 +490,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -545,7 +545,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -600,7 +600,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -655,7 +655,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -710,7 +710,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -770,7 +770,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlEvents_SinkHelper eventSinkHelper = (_IImageControlEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -876,7 +876,7 @@ namespace IMActX8
 			Monitor.Enter(this);
 			try 
 			{
-				int n = m_aEventSinkHelpers.Count;
+				int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 				for (int i = 0; i < n; i++) 
 				{
 					_IImageControlImgChanged_SinkHelper eventSinkHelper = (_IImageControlImgChanged_SinkHelper)m_aEventSinkHelpers[i];

@@ -97,6 +97,7 @@ ScanDone:
         ImTwain.CloseSource()
         Cursor.Current = Cursors.Default
         Me.Visible = False
+        If Err.Number <> 0 Then MsgBox(Err.Description)
         ' NewScan is True only when no page was saved. In that case the raw handle goes out
         ' through ScanPageCompleted if one was still held; otherwise ScanCompleted reports the
         ' file.
@@ -302,7 +303,7 @@ ScanDone:
             Case ImTwain80.Capabilities.Pixel_Flavor
                 code = True
         End Select
-
+        Return code
     End Function
 
     ''' <summary>
@@ -414,6 +415,7 @@ Gona:
                 If tag.Container = TagData.ContainerType.enumeration Then
                     Dim container As ImTwain80.IEnumeration
                     container = CType(tag.PossibleValues, ImTwain80.IEnumeration)
+                    itemtype = tag.DataType
                     ' ComboValues runs parallel to the combo items, holding the raw value for each
                     ' displayed text. Its upper bound of ItemCount leaves room for items 0 to
                     ' ItemCount - 1.
@@ -448,17 +450,22 @@ Gona:
                         Dim desc As String
                         Dim itemindex As Integer
                         desc = CStr(GetDescription(tag.Capability, i, tag.DataType))
-                        Do Until desc = ""
+                        ' Values are named from 0 up; the first value with no name ends the list.
+                        Do Until desc = "" Or desc = CStr(i)
                             itemindex = Combo.Items.Add(desc)
-                            If i = i Then
+                            ReDim Preserve ComboValues(itemindex)
+                            ComboValues(itemindex) = i
+                            If i = tag.CurrentValue Then
                                 Combo.SelectedIndex = itemindex
                             End If
+                            i = i + 1
+                            desc = CStr(GetDescription(tag.Capability, i, tag.DataType))
                         Loop
                     Else
                         'unrecognized tag, just display a numeric updown control
-                        UpDown.Value = CType(tag.CurrentValue, Decimal)
                         UpDown.Minimum = -1000
                         UpDown.Maximum = 1000
+                        UpDown.Value = CType(tag.CurrentValue, Decimal)
                     End If
                 ElseIf tag.Container = TagData.ContainerType.text Then
                     TextBox.Text = CStr(tag.CurrentValue)

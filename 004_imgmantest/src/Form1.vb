@@ -46,9 +46,9 @@ Public Class Form1
         If bShowAttributes Then
             tmpAttributes = CType(IM.ImageAttributes, IMActX8.Attributes) 'local var to hold for us to get it from IM properties
             For Each attrib In tmpAttributes
-                ' Attributes whose flags pass this test are listed with their flags and no value.
-                ' All others show their value and their flags in hex.
-                If CDbl(Hex(attrib.Flags)) >= 80000000 Then
+                ' Attributes whose flags have the high bit set are listed with their flags and no
+                ' value. All others show their value and their flags in hex.
+                If (attrib.Flags And &H80000000) <> 0 Then
                     attS = attS & attrib.Name & ": " & CStr(attrib.Type.ToString) & " Data Array " & CStr(attrib.Flags) & vbCr
                 Else
                     attS = attS & attrib.Name & ": " & attrib.Type.ToString & " " & System.Convert.ToString(attrib.Value) & " " & Hex(attrib.Flags) & vbCr
@@ -61,8 +61,9 @@ Public Class Form1
         Exit Sub
 ErrOpenHandler:
         ' Error 32526 resumes at the statement after the failing one. Any other error ends the
-        ' handler without a message.
+        ' handler with its message.
         If Err.Number = 32526 Then Resume Next
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub mnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave.Click
@@ -271,8 +272,9 @@ ErrOpenHandler:
         layout_frame = New ImTwain80.LayoutClass()
 
         ' The start point is a quarter of the reported extent. For example, an extent of 8.5 gives
-        ' 2.125. Frame.Right is not set here.
+        ' 2.125.
         layout_frame.Frame.Left = attrib * 0.25 ' get 25% percent of horizontal distance
+        layout_frame.Frame.Right = attrib * 0.5 ' get 50% of horizontal distance
         layout_frame.Frame.Top = attrib2 * 0.25 ' get 25 % of vertical distance 
         layout_frame.Frame.Bottom = attrib2 * 0.5 ' get 50% of vertical distance
         IMTwain.NegotiateCapability(33026, layout_frame)

@@ -44,7 +44,7 @@ namespace FXLib
 				System.Threading.Monitor.Enter(this);
 				try
 				{
-					int n = m_aEventSinkHelpers.Count;
+					int n = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					
 					for (int i = 0; i < n; ++i)
 					{

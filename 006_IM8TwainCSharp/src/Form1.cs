@@ -235,11 +235,12 @@ namespace IM8_Twain_CSharp
 			// Set Top Left Points & set the capability
 			ly.Frame.Left = Convert.ToDouble(imgWide) * 0.25;
 			// Left and Top start a quarter of the way in; for a width of 8.5 and a height of 11
-			// they are 2.125 and 2.75, and Bottom below is 5.5.
+			// they are 2.125 and 2.75, and Right and Bottom below are 4.25 and 5.5.
 			ly.Frame.Top = Convert.ToDouble(imgHight) * 0.25;
 
 			// Set how much we should scan
-			ly.Frame.Bottom= Convert.ToInt32(imgHight) * 0.5;
+			ly.Frame.Right = Convert.ToDouble(imgWide) * 0.5;
+			ly.Frame.Bottom= Convert.ToDouble(imgHight) * 0.5;
 
 			// Pass the frame coordinate to the scanner
 			imtwain.NegotiateCapability(FrameLayoutCapability, ly);
@@ -296,6 +297,7 @@ namespace IM8_Twain_CSharp
 			{
 				im1.hDIB = scannedFrame;
 				im1.Refresh();
+				EnableSave();
 				i++;
 				scannedFrame = imtwain.ScanPage(false);
 			}
@@ -325,9 +327,8 @@ namespace IM8_Twain_CSharp
 			fm.Top = 0;
 
 			// Set how much we should scan
-			fm.Right = Convert.ToInt32(imgWide);
-			// Convert.ToInt32 rounds to whole units, so a width of 21.59 becomes 22.
-			fm.Bottom = Convert.ToInt32(imgHight);
+			fm.Right = Convert.ToDouble(imgWide);
+			fm.Bottom = Convert.ToDouble(imgHight);
 
 			// Pass the frame coordinate to the scanner
 			imtwain.SetCapability(Convert.ToInt32(ImTwain80.Capabilities.ICAP_FRAMES), fm, Convert.ToInt32(ImTwain80.DataTypes.FRAME));

@@ -55,8 +55,8 @@ public class Form1Tests
         using (Form1 f = Started())
         {
             Click(f, "mnuScanPortion");
-            Assert.Equal(638, Image(f).ImageWidth);
-            Assert.InRange(Image(f).ImageHeight, 307, 308);
+            Assert.InRange(Image(f).ImageWidth, 212, 213);
+            Assert.InRange(Image(f).ImageHeight, 292, 293);
             Assert.Equal(16777216, Image(f).ImageColors);
             Assert.True(Enabled(f, "mnuSaveAs"));
             Assert.True(Enabled(f, "mnuClose"));
@@ -64,12 +64,14 @@ public class Form1Tests
     }
 
     [Fact]
-    public void ScanMultiplePagesShowsTheLastOne()
+    public void ScanMultiplePagesShowsTheLastOneAndEnablesSaving()
     {
         using (Form1 f = Started())
         {
             Click(f, "mnuScanMultiple");
             Assert.Equal(Color.Blue.ToArgb(), Shown(Image(f), 5, 5).ToArgb());
+            Assert.True(Enabled(f, "mnuSaveAs"));
+            Assert.True(Enabled(f, "mnuClose"));
         }
     }
 

@@ -72,6 +72,19 @@ Public Class AcquireTests
     End Sub
 
     <Fact>
+    Public Sub TheFeedersDuplexIsChosenByName()
+        Using f As New MainFrm(), a As Acquire = OpenAcquire(f)
+            Choose(a, "Scanner:", "Sheet Feeder")
+            a.TreeView.SelectedNode = Node(a, "Duplex:")
+            Assert.Equal({"None", "One Pass", "Two Pass"}, a.Combo.Items.Cast(Of String)())
+            Assert.Equal("One Pass", a.Combo.SelectedItem)
+            Choose(a, "Duplex:", "Two Pass")
+            a.btnScan.PerformClick()
+            Assert.Contains("NegotiateCapability Duplex 2", File.ReadAllText(logFile))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ScanWritesEveryPageAndTheMainWindowShowsThem()
         Using f As New MainFrm(), a As Acquire = OpenAcquire(f)
             a.btnScan.PerformClick()

@@ -22,10 +22,10 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Public Sub ScanPortionTakesTheLowerRightOfTheQuarterPoints()
+    Public Sub ScanPortionTakesTheQuarterToHalfOfTheScanner()
         Using f As Form1 = Started()
             f.mnuScanPortion.PerformClick()
-            Assert.Equal(638, f.IM.ImageWidth)
+            Assert.InRange(f.IM.ImageWidth, 212, 213)
             Assert.InRange(f.IM.ImageHeight, 292, 293)
             Assert.Equal(16777216, f.IM.ImageColors)
             Assert.Equal(Color.Red.ToArgb(), Shown(f.IM, 5, 5).ToArgb())
