@@ -1,5 +1,3 @@
-using AxFXLib;
-
 namespace AxFXLib
 {
     /// <summary>

@@ -225,7 +225,7 @@ namespace AxFXLib
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("MouseIcon", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.MouseIcon)));
+                return GetPictureFromIPicture(this.ocx.MouseIcon);
             }
             set {
                 if ((this.ocx == null)) {

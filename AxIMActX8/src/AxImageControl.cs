@@ -79,7 +79,7 @@ namespace AxIMActX8
 				// one.
 				base.Enabled = value;
 				if(ocx != null) 
-					ocx.Enabled = (bool)value;
+					ocx.Enabled = value;
 			}
 		}
 		
@@ -95,14 +95,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (string)(ocx.Picture);
+                return ocx.Picture;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Picture = (string)value;
+                ocx.Picture = value;
             }
         }
 
@@ -113,7 +113,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageWidth", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageWidth);
+                return ocx.ImageWidth;
             }
         }
 
@@ -124,7 +124,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageHeight", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageHeight);
+                return ocx.ImageHeight;
             }
         }
 
@@ -135,7 +135,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageColors", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageColors);
+                return ocx.ImageColors;
             }
         }
 
@@ -146,14 +146,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleLeft", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ScaleLeft);
+                return ocx.ScaleLeft;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleLeft", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ScaleLeft = (int)value;
+                ocx.ScaleLeft = value;
             }
         }
 
@@ -164,14 +164,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleTop", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ScaleTop);
+                return ocx.ScaleTop;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleTop", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ScaleTop = (int)value;
+                ocx.ScaleTop = value;
             }
         }
 
@@ -182,14 +182,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleWidth", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ScaleWidth);
+                return ocx.ScaleWidth;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleWidth", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ScaleWidth = (int)value;
+                ocx.ScaleWidth = value;
             }
         }
 
@@ -200,14 +200,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Scrollbars", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (bool)(ocx.Scrollbars);
+                return ocx.Scrollbars;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Scrollbars", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Scrollbars = (bool)value;
+                ocx.Scrollbars = value;
             }
         }
 
@@ -222,14 +222,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("CtlSelect", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (bool)(ocx.Select);
+                return ocx.Select;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("CtlSelect", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Select = (bool)value;
+                ocx.Select = value;
             }
         }
 
@@ -240,14 +240,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Magnification", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (short)(ocx.Magnification);
+                return ocx.Magnification;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Magnification", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Magnification = (short)value;
+                ocx.Magnification = value;
             }
         }
 
@@ -258,14 +258,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcLeft", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.SrcLeft);
+                return ocx.SrcLeft;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcLeft", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.SrcLeft = (int)value;
+                ocx.SrcLeft = value;
             }
         }
 
@@ -276,14 +276,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcTop", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.SrcTop);
+                return ocx.SrcTop;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcTop", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.SrcTop = (int)value;
+                ocx.SrcTop = value;
             }
         }
 
@@ -294,14 +294,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcRight", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.SrcRight);
+                return ocx.SrcRight;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcRight", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.SrcRight = (int)value;
+                ocx.SrcRight = value;
             }
         }
 
@@ -312,14 +312,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcBottom", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.SrcBottom);
+                return ocx.SrcBottom;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SrcBottom", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.SrcBottom = (int)value;
+                ocx.SrcBottom = value;
             }
         }
 
@@ -330,14 +330,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("AutoDraw", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (bool)(ocx.AutoDraw);
+                return ocx.AutoDraw;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("AutoDraw", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.AutoDraw = (bool)value;
+                ocx.AutoDraw = value;
             }
         }
 
@@ -348,14 +348,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageXRes", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageXRes);
+                return ocx.ImageXRes;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageXRes", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ImageXRes = (int)value;
+                ocx.ImageXRes = value;
             }
         }
 
@@ -366,14 +366,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageYRes", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageYRes);
+                return ocx.ImageYRes;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageYRes", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ImageYRes = (int)value;
+                ocx.ImageYRes = value;
             }
         }
 
@@ -384,7 +384,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ExtensionCount", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (short)(ocx.ExtensionCount);
+                return ocx.ExtensionCount;
             }
         }
 
@@ -395,14 +395,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SaveOptions", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (string)(ocx.SaveOptions);
+                return ocx.SaveOptions;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SaveOptions", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.SaveOptions = (string)value;
+                ocx.SaveOptions = value;
             }
         }
 
@@ -413,7 +413,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("PaletteEntries", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (short)(ocx.PaletteEntries);
+                return ocx.PaletteEntries;
             }
         }
 
@@ -424,7 +424,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageFlags", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageFlags);
+                return ocx.ImageFlags;
             }
 
         }
@@ -436,14 +436,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Quality", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (short)(ocx.Quality);
+                return ocx.Quality;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Quality", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Quality = (short)value;
+                ocx.Quality = value;
             }
         }
 
@@ -454,14 +454,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("EmbedLength", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.EmbedLength);
+                return ocx.EmbedLength;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("EmbedLength", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.EmbedLength = (int)value;
+                ocx.EmbedLength = value;
             }
         }
 
@@ -472,14 +472,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("EmbedOffset", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.EmbedOffset);
+                return ocx.EmbedOffset;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("EmbedOffset", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.EmbedOffset = (int)value;
+                ocx.EmbedOffset = value;
             }
         }
 
@@ -490,14 +490,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Ext", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (string)(ocx.Ext);
+                return ocx.Ext;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Ext", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Ext = (string)value;
+                ocx.Ext = value;
             }
         }
 
@@ -508,7 +508,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DisplayColors", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.DisplayColors);
+                return ocx.DisplayColors;
             }
         }
 
@@ -519,14 +519,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("AppendImage", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (bool)(ocx.AppendImage);
+                return ocx.AppendImage;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("AppendImage", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.AppendImage = (bool)value;
+                ocx.AppendImage = value;
             }
         }
 
@@ -537,14 +537,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("StatusEnabled", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (bool)(ocx.StatusEnabled);
+                return ocx.StatusEnabled;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("StatusEnabled", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.StatusEnabled = (bool)value;
+                ocx.StatusEnabled = value;
             }
         }
 
@@ -560,7 +560,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hDC", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.hDC);
+                return ocx.hDC;
             }
         }
 
@@ -571,14 +571,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hDIB", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.hDIB);
+                return ocx.hDIB;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hDIB", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.hDIB = (int)value;
+                ocx.hDIB = value;
             }
         }
 
@@ -589,14 +589,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hImage", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.hImage);
+                return ocx.hImage;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hImage", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.hImage = (int)value;
+                ocx.hImage = value;
             }
         }
 
@@ -607,14 +607,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hPalette", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.hPalette);
+                return ocx.hPalette;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hPalette", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.hPalette = (int)value;
+                ocx.hPalette = value;
             }
         }
 
@@ -625,14 +625,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("PrnHdc", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.PrnHdc);
+                return ocx.PrnHdc;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("PrnHdc", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.PrnHdc = (int)value;
+                ocx.PrnHdc = value;
             }
         }
 
@@ -643,14 +643,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MemoryFormat", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (string)(ocx.MemoryFormat);
+                return ocx.MemoryFormat;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MemoryFormat", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.MemoryFormat = (string)value;
+                ocx.MemoryFormat = value;
             }
         }
 
@@ -661,14 +661,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageDataSize", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ImageDataSize);
+                return ocx.ImageDataSize;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageDataSize", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ImageDataSize = (int)value;
+                ocx.ImageDataSize = value;
             }
         }
 
@@ -679,14 +679,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hImageData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.hImageData);
+                return ocx.hImageData;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hImageData", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.hImageData = (int)value;
+                ocx.hImageData = value;
             }
         }
 
@@ -697,7 +697,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Pages", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.Pages);
+                return ocx.Pages;
             }
         }
 
@@ -708,14 +708,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("PageNumber", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.PageNumber);
+                return ocx.PageNumber;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("PageNumber", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.PageNumber = (int)value;
+                ocx.PageNumber = value;
             }
         }
 
@@ -726,14 +726,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstTop", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.DstTop);
+                return ocx.DstTop;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstTop", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.DstTop = (int)value;
+                ocx.DstTop = value;
             }
         }
 
@@ -744,14 +744,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstLeft", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.DstLeft);
+                return ocx.DstLeft;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstLeft", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.DstLeft = (int)value;
+                ocx.DstLeft = value;
             }
         }
 
@@ -762,14 +762,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstRight", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.DstRight);
+                return ocx.DstRight;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstRight", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.DstRight = (int)value;
+                ocx.DstRight = value;
             }
         }
 
@@ -780,14 +780,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstBottom", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.DstBottom);
+                return ocx.DstBottom;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DstBottom", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.DstBottom = (int)value;
+                ocx.DstBottom = value;
             }
         }
 
@@ -798,7 +798,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LoadStatus", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.LoadStatus);
+                return ocx.LoadStatus;
             }
         }
 
@@ -812,7 +812,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ReadyState", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ReadyState);
+                return ocx.ReadyState;
             }
         }
 
@@ -827,7 +827,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("hWnd", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.hWnd);
+                return ocx.hWnd;
             }
         }
 
@@ -838,14 +838,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleHeight", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.ScaleHeight);
+                return ocx.ScaleHeight;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleHeight", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ScaleHeight = (int)value;
+                ocx.ScaleHeight = value;
             }
         }
 
@@ -856,14 +856,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Compression", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (IMActX8.enumCompression)(ocx.Compression);
+                return ocx.Compression;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Compression", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Compression = (IMActX8.enumCompression)value;
+                ocx.Compression = value;
             }
         }
 
@@ -874,14 +874,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("AutoScale", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (IMActX8.enumAutoScale)(ocx.AutoScale);
+                return ocx.AutoScale;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("AutoScale", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.AutoScale = (IMActX8.enumAutoScale)value;
+                ocx.AutoScale = value;
             }
         }
 
@@ -892,14 +892,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Overwrite", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (IMActX8.enumOverwrite)(ocx.Overwrite);
+                return ocx.Overwrite;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Overwrite", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.Overwrite = (IMActX8.enumOverwrite)value;
+                ocx.Overwrite = value;
             }
         }
 
@@ -910,14 +910,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleMethod", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (IMActX8.enumScaleMethod)(ocx.ScaleMethod);
+                return ocx.ScaleMethod;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ScaleMethod", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.ScaleMethod = (IMActX8.enumScaleMethod)value;
+                ocx.ScaleMethod = value;
             }
         }
 
@@ -928,14 +928,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DitherMethod", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (IMActX8.enumDitherMethod)(ocx.DitherMethod);
+                return ocx.DitherMethod;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DitherMethod", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.DitherMethod = (IMActX8.enumDitherMethod)value;
+                ocx.DitherMethod = value;
             }
         }
 
@@ -979,7 +979,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("VBPicture", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (Image)(GetPictureFromIPicture(ocx.VBPicture));
+                return GetPictureFromIPicture(ocx.VBPicture);
             }
 
             set
@@ -1000,14 +1000,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("BorderStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (short)(ocx.BorderStyle);
+                return ocx.BorderStyle;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("BorderStyle", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.BorderStyle = (short)value;
+                ocx.BorderStyle = value;
             }
         }
 
@@ -1018,14 +1018,14 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MousePointer", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (IMActX8.enumMousePointer)(ocx.MousePointer);
+                return ocx.MousePointer;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MousePointer", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.MousePointer = (IMActX8.enumMousePointer)value;
+                ocx.MousePointer = value;
             }
         }
 
@@ -1040,7 +1040,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MouseIcon", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (Image)(GetPictureFromIPicture(ocx.MouseIcon));
+                return GetPictureFromIPicture(ocx.MouseIcon);
             }
 
             set
@@ -1059,7 +1059,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageBitDepth", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (short)(ocx.ImageBitDepth);
+                return ocx.ImageBitDepth;
             }
         }
 
@@ -1074,7 +1074,7 @@ namespace AxIMActX8
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageAttributes", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (object)(ocx.ImageAttributes);
+                return ocx.ImageAttributes;
             }
         }
 
@@ -1082,7 +1082,7 @@ namespace AxIMActX8
 
         #region Event Wrappers for AxHost Implementation
 
-        private System.EventHandler a;
+        private System.EventHandler readyStateChange;
 
 		/// <summary>
 		/// Handlers are kept in a private delegate and called from RaiseOnReadyStateChange when the
@@ -1093,12 +1093,12 @@ namespace AxIMActX8
             // Add and remove lock on this instance. Without the lock, two threads subscribing at
             // once could each combine from the same old delegate and one handler would be lost.
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { a = (System.EventHandler)System.Delegate.Combine(a, value); }
+            add { readyStateChange = (System.EventHandler)System.Delegate.Combine(readyStateChange, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { a = (System.EventHandler)System.Delegate.Remove(a, value); }
+            remove { readyStateChange = (System.EventHandler)System.Delegate.Remove(readyStateChange, value); }
 		}
 		
-        private _IImageControlEvents_KeyUpEventHandler b;
+        private _IImageControlEvents_KeyUpEventHandler keyUpEvent;
 
         /// <summary>
         /// The Event suffix keeps this name from colliding with Control's inherited KeyUp event.
@@ -1108,112 +1108,112 @@ namespace AxIMActX8
         public event _IImageControlEvents_KeyUpEventHandler KeyUpEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { b = (_IImageControlEvents_KeyUpEventHandler)System.Delegate.Combine(b, value); }
+            add { keyUpEvent = (_IImageControlEvents_KeyUpEventHandler)System.Delegate.Combine(keyUpEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { b = (_IImageControlEvents_KeyUpEventHandler)System.Delegate.Remove(b, value); }
+            remove { keyUpEvent = (_IImageControlEvents_KeyUpEventHandler)System.Delegate.Remove(keyUpEvent, value); }
         }
 
-        private _IImageControlEvents_KeyPressEventHandler c;
+        private _IImageControlEvents_KeyPressEventHandler keyPressEvent;
 
         public event _IImageControlEvents_KeyPressEventHandler KeyPressEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { c = (_IImageControlEvents_KeyPressEventHandler)System.Delegate.Combine(c, value); }
+            add { keyPressEvent = (_IImageControlEvents_KeyPressEventHandler)System.Delegate.Combine(keyPressEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { c = (_IImageControlEvents_KeyPressEventHandler)System.Delegate.Remove(c, value); }
+            remove { keyPressEvent = (_IImageControlEvents_KeyPressEventHandler)System.Delegate.Remove(keyPressEvent, value); }
         }
 
-        private _IImageControlEvents_KeyDownEventHandler d;
+        private _IImageControlEvents_KeyDownEventHandler keyDownEvent;
 
         public event _IImageControlEvents_KeyDownEventHandler KeyDownEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { d = (_IImageControlEvents_KeyDownEventHandler)System.Delegate.Combine(d, value); }
+            add { keyDownEvent = (_IImageControlEvents_KeyDownEventHandler)System.Delegate.Combine(keyDownEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { d = (_IImageControlEvents_KeyDownEventHandler)System.Delegate.Remove(d, value); }
+            remove { keyDownEvent = (_IImageControlEvents_KeyDownEventHandler)System.Delegate.Remove(keyDownEvent, value); }
         }
 
-        private _IImageControlEvents_SelectEventHandler f;
+        private _IImageControlEvents_SelectEventHandler selectEvent;
 
         public event _IImageControlEvents_SelectEventHandler SelectEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { f = (_IImageControlEvents_SelectEventHandler)System.Delegate.Combine(f, value); }
+            add { selectEvent = (_IImageControlEvents_SelectEventHandler)System.Delegate.Combine(selectEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { f = (_IImageControlEvents_SelectEventHandler)System.Delegate.Remove(f, value); }
+            remove { selectEvent = (_IImageControlEvents_SelectEventHandler)System.Delegate.Remove(selectEvent, value); }
         }
 
-        private _IImageControlEvents_ScrollEventHandler g;
+        private _IImageControlEvents_ScrollEventHandler scroll;
 
         public event _IImageControlEvents_ScrollEventHandler Scroll
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { g = (_IImageControlEvents_ScrollEventHandler)System.Delegate.Combine(g, value); }
+            add { scroll = (_IImageControlEvents_ScrollEventHandler)System.Delegate.Combine(scroll, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { g = (_IImageControlEvents_ScrollEventHandler)System.Delegate.Remove(g, value); }
+            remove { scroll = (_IImageControlEvents_ScrollEventHandler)System.Delegate.Remove(scroll, value); }
         }
 
-        private System.EventHandler h;
+        private System.EventHandler paintEvent;
 
         public event System.EventHandler PaintEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { h = (System.EventHandler)System.Delegate.Combine(h, value); }
+            add { paintEvent = (System.EventHandler)System.Delegate.Combine(paintEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { h = (System.EventHandler)System.Delegate.Remove(h, value); }
+            remove { paintEvent = (System.EventHandler)System.Delegate.Remove(paintEvent, value); }
         }
 
-        private _IImageControlEvents_MouseUpEventHandler i;
+        private _IImageControlEvents_MouseUpEventHandler mouseUpEvent;
 
         public event _IImageControlEvents_MouseUpEventHandler MouseUpEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { i = (_IImageControlEvents_MouseUpEventHandler)System.Delegate.Combine(i, value); }
+            add { mouseUpEvent = (_IImageControlEvents_MouseUpEventHandler)System.Delegate.Combine(mouseUpEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { i = (_IImageControlEvents_MouseUpEventHandler)System.Delegate.Remove(i, value); }
+            remove { mouseUpEvent = (_IImageControlEvents_MouseUpEventHandler)System.Delegate.Remove(mouseUpEvent, value); }
         }
 
-        private _IImageControlEvents_MouseDownEventHandler j;
+        private _IImageControlEvents_MouseDownEventHandler mouseDownEvent;
 
         public event _IImageControlEvents_MouseDownEventHandler MouseDownEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { j = (_IImageControlEvents_MouseDownEventHandler)System.Delegate.Combine(j, value); }
+            add { mouseDownEvent = (_IImageControlEvents_MouseDownEventHandler)System.Delegate.Combine(mouseDownEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { j = (_IImageControlEvents_MouseDownEventHandler)System.Delegate.Remove(j, value); }
+            remove { mouseDownEvent = (_IImageControlEvents_MouseDownEventHandler)System.Delegate.Remove(mouseDownEvent, value); }
         }
 
-        private _IImageControlEvents_MouseMoveEventHandler k;
+        private _IImageControlEvents_MouseMoveEventHandler mouseMoveEvent;
 
         public event _IImageControlEvents_MouseMoveEventHandler MouseMoveEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { k = (_IImageControlEvents_MouseMoveEventHandler)System.Delegate.Combine(k, value); }
+            add { mouseMoveEvent = (_IImageControlEvents_MouseMoveEventHandler)System.Delegate.Combine(mouseMoveEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { k = (_IImageControlEvents_MouseMoveEventHandler)System.Delegate.Remove(k, value); }
+            remove { mouseMoveEvent = (_IImageControlEvents_MouseMoveEventHandler)System.Delegate.Remove(mouseMoveEvent, value); }
         }
 
-        private System.EventHandler l;
+        private System.EventHandler dblClick;
 
         public event System.EventHandler DblClick
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { l = (System.EventHandler)System.Delegate.Combine(l, value); }
+            add { dblClick = (System.EventHandler)System.Delegate.Combine(dblClick, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { l = (System.EventHandler)System.Delegate.Remove(l, value); }
+            remove { dblClick = (System.EventHandler)System.Delegate.Remove(dblClick, value); }
         }
 
-        private System.EventHandler m;
+        private System.EventHandler clickEvent;
 
         public event System.EventHandler ClickEvent
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { m = (System.EventHandler)System.Delegate.Combine(m, value); }
+            add { clickEvent = (System.EventHandler)System.Delegate.Combine(clickEvent, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { m = (System.EventHandler)System.Delegate.Remove(m, value); }
+            remove { clickEvent = (System.EventHandler)System.Delegate.Remove(clickEvent, value); }
         }
 
-        private _IImageControlEvents_StatusEventHandler n;
+        private _IImageControlEvents_StatusEventHandler status;
 
         /// <summary>
         /// Status is the class's DefaultEvent, so the designer wires this event when the control is
@@ -1222,9 +1222,9 @@ namespace AxIMActX8
         public event _IImageControlEvents_StatusEventHandler Status
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { n = (_IImageControlEvents_StatusEventHandler)System.Delegate.Combine(n, value); }
+            add { status = (_IImageControlEvents_StatusEventHandler)System.Delegate.Combine(status, value); }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { n = (_IImageControlEvents_StatusEventHandler)System.Delegate.Remove(n, value); }
+            remove { status = (_IImageControlEvents_StatusEventHandler)System.Delegate.Remove(status, value); }
         }
 
         #endregion
@@ -1261,7 +1261,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("GetRow", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (object)(ocx.GetRow(row, ref start, ref len));
+            return ocx.GetRow(row, ref start, ref len);
         }
 
         /// <summary>
@@ -1293,7 +1293,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("get_Blue", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (int)(ocx.get_Blue(index));
+            return ocx.get_Blue(index);
         }
 
         public virtual void set_Green(short index, int pVal)
@@ -1307,7 +1307,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("get_Green", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (int)(ocx.get_Green(index));
+            return ocx.get_Green(index);
         }
 
         public virtual void set_Red(short index, int pVal)
@@ -1321,7 +1321,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("get_Red", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (int)(ocx.get_Red(index));
+            return ocx.get_Red(index);
         }
 
         /// <summary>
@@ -1367,7 +1367,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("get_Extension", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (string)(ocx.get_Extension(index));
+            return ocx.get_Extension(index);
         }
 
         /// <summary>
@@ -1388,7 +1388,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("SaveAs", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (string)(ocx.SaveAs(fileName, ref saveAttributes));
+            return ocx.SaveAs(fileName, ref saveAttributes);
         }
 
         public virtual void ReduceTo(int nColors, bool greyScale, bool optimizedPalette)
@@ -1416,7 +1416,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("Contrast", AxHost.ActiveXInvokeKind.MethodInvoke);
-            ocx.Contrast(percentage, median, (IMActX8.Channels)channel);
+            ocx.Contrast(percentage, median, channel);
         }
 
         public virtual void Gamma(float gammaValue)
@@ -1444,7 +1444,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("Filter", AxHost.ActiveXInvokeKind.MethodInvoke);
-            ocx.Filter((IMActX8.enumFilterTypes)filterType);
+            ocx.Filter(filterType);
         }
 
         /// <summary>
@@ -1455,7 +1455,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("Rotate", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (int)(ocx.Rotate(degrees, backColor));
+            return ocx.Rotate(degrees, backColor);
         }
 
         public virtual void PrintEndDoc()
@@ -1546,7 +1546,7 @@ namespace AxIMActX8
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("GetFileName", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (bool)(ocx.GetFileName());
+            return ocx.GetFileName();
         }
 
         #endregion
@@ -1626,67 +1626,67 @@ namespace AxIMActX8
         /// </summary>
         internal void RaiseOnReadyStateChange(object sender, System.EventArgs e)
         {
-            if (a != null) a((object)sender, (System.EventArgs)e);
+            if (readyStateChange != null) readyStateChange(sender, e);
         }
 
         internal void RaiseOnKeyUpEvent(object sender, _IImageControlEvents_KeyUpEvent e)
         {
-            if (b != null) b((object)sender, (_IImageControlEvents_KeyUpEvent)e);
+            if (keyUpEvent != null) keyUpEvent(sender, e);
         }
 
         internal void RaiseOnKeyPressEvent(object sender, _IImageControlEvents_KeyPressEvent e)
         {
-            if (c != null) c((object)sender, (_IImageControlEvents_KeyPressEvent)e);
+            if (keyPressEvent != null) keyPressEvent(sender, e);
         }
 
         internal void RaiseOnKeyDownEvent(object sender, _IImageControlEvents_KeyDownEvent e)
         {
-            if (d != null) d((object)sender, (_IImageControlEvents_KeyDownEvent)e);
+            if (keyDownEvent != null) keyDownEvent(sender, e);
         }
 
         internal void RaiseOnSelectEvent(object sender, _IImageControlEvents_SelectEvent e)
         {
-            if (f != null) f((object)sender, (_IImageControlEvents_SelectEvent)e);
+            if (selectEvent != null) selectEvent(sender, e);
         }
 
         internal void RaiseOnScroll(object sender, _IImageControlEvents_ScrollEvent e)
         {
-            if (g != null) g((object)sender, (_IImageControlEvents_ScrollEvent)e);
+            if (scroll != null) scroll(sender, e);
         }
 
         internal void RaiseOnPaintEvent(object sender, System.EventArgs e)
         {
-            if (h != null) h((object)sender, (System.EventArgs)e);
+            if (paintEvent != null) paintEvent(sender, e);
         }
 
         internal void RaiseOnMouseUpEvent(object sender, _IImageControlEvents_MouseUpEvent e)
         {
-            if (i != null) i((object)sender, (_IImageControlEvents_MouseUpEvent)e);
+            if (mouseUpEvent != null) mouseUpEvent(sender, e);
         }
 
         internal void RaiseOnMouseDownEvent(object sender, _IImageControlEvents_MouseDownEvent e)
         {
-            if (j != null) j((object)sender, (_IImageControlEvents_MouseDownEvent)e);
+            if (mouseDownEvent != null) mouseDownEvent(sender, e);
         }
 
         internal void RaiseOnMouseMoveEvent(object sender, _IImageControlEvents_MouseMoveEvent e)
         {
-            if (k != null) k((object)sender, (_IImageControlEvents_MouseMoveEvent)e);
+            if (mouseMoveEvent != null) mouseMoveEvent(sender, e);
         }
 
         internal void RaiseOnDblClick(object sender, System.EventArgs e)
         {
-            if (l != null) l((object)sender, (System.EventArgs)e);
+            if (dblClick != null) dblClick(sender, e);
         }
 
         internal void RaiseOnClickEvent(object sender, System.EventArgs e)
         {
-            if (m != null) m((object)sender, (System.EventArgs)e);
+            if (clickEvent != null) clickEvent(sender, e);
         }
 
         internal void RaiseOnStatus(object sender, _IImageControlEvents_StatusEvent e)
         {
-            if (n != null) n((object)sender, (_IImageControlEvents_StatusEvent)e);
+            if (status != null) status(sender, e);
         }
 
 		#endregion

@@ -48,7 +48,7 @@ namespace AxImTwain80
 			{
 				base.Enabled = value;
 				if (ocx != null)
-					ocx.Enabled = (bool)value;
+					ocx.Enabled = value;
 			}
 		}
 
@@ -59,14 +59,14 @@ namespace AxImTwain80
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("TransferMode", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (ImTwain80.Transfer)(ocx.TransferMode);
+                return ocx.TransferMode;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("TransferMode", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.TransferMode = (ImTwain80.Transfer)value;
+                ocx.TransferMode = value;
             }
         }
 
@@ -77,14 +77,14 @@ namespace AxImTwain80
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MaxPages", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (int)(ocx.MaxPages);
+                return ocx.MaxPages;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MaxPages", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.MaxPages = (int)value;
+                ocx.MaxPages = value;
             }
         }
 
@@ -95,14 +95,14 @@ namespace AxImTwain80
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DebugLogFile", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (string)(ocx.DebugLogFile);
+                return ocx.DebugLogFile;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DebugLogFile", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.DebugLogFile = (string)value;
+                ocx.DebugLogFile = value;
             }
         }
 
@@ -113,14 +113,14 @@ namespace AxImTwain80
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("CurrentSource", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (ImTwain80.IIdentity)(ocx.CurrentSource);
+                return ocx.CurrentSource;
             }
 
             set
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("CurrentSource", AxHost.ActiveXInvokeKind.PropertySet);
-                ocx.CurrentSource = (ImTwain80.IIdentity)value;
+                ocx.CurrentSource = value;
             }
         }
 
@@ -131,7 +131,7 @@ namespace AxImTwain80
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Sources", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (ImTwain80.ISources)(ocx.Sources);
+                return ocx.Sources;
             }
         }
 
@@ -139,14 +139,14 @@ namespace AxImTwain80
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("GetCapability", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (bool)(ocx.GetCapability(capability, out value, out dataType));
+            return ocx.GetCapability(capability, out value, out dataType);
         }
 
         public virtual bool NegotiateCapability(int capability, object value)
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("NegotiateCapability", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (bool)(ocx.NegotiateCapability(capability, value));
+            return ocx.NegotiateCapability(capability, value);
         }
 
         public virtual void SetCapability(int capability, object value, int dataType)
@@ -160,7 +160,7 @@ namespace AxImTwain80
         {
             if (ocx == null)
                 throw new AxHost.InvalidActiveXStateException("ScanPage", AxHost.ActiveXInvokeKind.MethodInvoke);
-            return (int)(ocx.ScanPage(showUI));
+            return ocx.ScanPage(showUI);
         }
 
         public virtual void CloseSource()
