@@ -24,9 +24,6 @@ namespace IM8_Twain_CSharp
 		private AxIMActX8.AxImageControl im1;
 		private AxImTwain80.AxImTwain imtwain;
 
-		// Custom capability used to pass the layout to the scanner
-		private const int FrameLayoutCapability = 33026;
-
 		/// <summary>
 		/// Required designer variable.
 		/// </summary>
@@ -243,7 +240,7 @@ namespace IM8_Twain_CSharp
 			ly.Frame.Bottom= Convert.ToDouble(imgHight) * 0.5;
 
 			// Pass the frame coordinate to the scanner
-			imtwain.NegotiateCapability(FrameLayoutCapability, ly);
+			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Icap_Custom_Paper_Size), ly);
 
 			// This scan requests colour pixels.
 			imtwain.NegotiateCapability(Convert.ToInt32(ImTwain80.Capabilities.Pixel_Type), ImTwain80.PixelTypes.TWPT_RGB);

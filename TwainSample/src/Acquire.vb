@@ -79,9 +79,9 @@ Public Class Acquire
                 ' Two-colour pages get a different compression setting from all other images. It
                 ' is set only on the first page and kept for the pages that follow.
                 If ImgMan.ImageColors = 2 Then
-                    ImgMan.Compression = 5
+                    ImgMan.Compression = IMActX8.enumCompression.Group4
                 Else
-                    ImgMan.Compression = 1
+                    ImgMan.Compression = IMActX8.enumCompression.LZW
                 End If
             Else
                 ' Pages after the first are added to the same multi-page file.
@@ -322,7 +322,7 @@ ScanDone:
         Dim BitDepth As ImTwain80.BitDepthReduction
         Dim flavor As ImTwain80.PixelFlavor
         ' A failed conversion returns an empty string instead of raising an error.
-        On Error GoTo Gona
+        On Error GoTo NoDescription
         Select Case cap
             Case ImTwain80.Capabilities.Custom_Paper_Size
                 custpapsize = CType(val, ImTwain80.PaperSizes)
@@ -363,7 +363,7 @@ ScanDone:
             End If
         End If
         Return result
-Gona:
+NoDescription:
         Return ""
     End Function
 

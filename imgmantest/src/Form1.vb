@@ -102,15 +102,13 @@ ErrOpenHandler:
     End Sub
 
     Private Sub mnuMaintainAspect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMaintainAspect.Click
-        ' The values 1 and 2 go with the Maintain Aspect and Stretch menu items. 0 is the same
-        ' NoScale used in mnuNoScale_Click.
-        IM.AutoScale = 1
+        IM.AutoScale = IMActX8.enumAutoScale.MaintainAspect
         IM.RePaint()
 
     End Sub
 
     Private Sub mnuStretch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStretch.Click
-        IM.AutoScale = 2
+        IM.AutoScale = IMActX8.enumAutoScale.Stretch
         IM.RePaint()
     End Sub
 
@@ -266,8 +264,8 @@ ErrOpenHandler:
 
         'GET THE bottom, right coordinates of the capability area of the scanner.
         ' These are the upper limits
-        IMTwain.GetCapability(4369, attrib, lngRC)
-        IMTwain.GetCapability(4370, attrib2, lngRC)
+        IMTwain.GetCapability(ImTwain80.Capabilities.ICAP_PHYSICALWIDTH, attrib, lngRC)
+        IMTwain.GetCapability(ImTwain80.Capabilities.ICAP_PHYSICALHEIGHT, attrib2, lngRC)
         'SET THE LAYOUT GEOMETRY
         layout_frame = New ImTwain80.LayoutClass()
 
@@ -277,10 +275,10 @@ ErrOpenHandler:
         layout_frame.Frame.Right = attrib * 0.5 ' get 50% of horizontal distance
         layout_frame.Frame.Top = attrib2 * 0.25 ' get 25 % of vertical distance 
         layout_frame.Frame.Bottom = attrib2 * 0.5 ' get 50% of vertical distance
-        IMTwain.NegotiateCapability(33026, layout_frame)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Icap_Custom_Paper_Size, layout_frame)
 
         'GET/SET PIXEL TYPE WE WANT (b/w,grayscale,color)
-        IMTwain.NegotiateCapability(257, ImTwain80.PixelTypes.twpt_RGB)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Pixel_Type, ImTwain80.PixelTypes.twpt_RGB)
 
         'MAXIMUM NUMBER OF PAGES TO SCAN
         IMTwain.MaxPages = 1
@@ -305,10 +303,10 @@ ErrOpenHandler:
         IMTwain.DebugLogFile = "C:\imTwain.txt"
 
         ' The IMTwain Control communicates with a TWAIN source with methods such as NegotiateCapability
-        IMTwain.NegotiateCapability(4098, True)
-        IMTwain.NegotiateCapability(4103, True)
-        IMTwain.NegotiateCapability(4115, True)
-        IMTwain.NegotiateCapability(4107, False)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Feeder_Enabled, True)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Auto_Feed, True)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Duplex_Enabled, True)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Indicators, False)
 
         IMTwain.MaxPages = 10  ' this truncates the loop below
         ctr = 0
@@ -338,11 +336,11 @@ ErrOpenHandler:
         IMTwain.DebugLogFile = "C:\imTwain.txt"
 
         'Change the units of measurement to centimeters
-        IMTwain.SetCapability(258, ImTwain80.Units.Centimeters, 4)
+        IMTwain.SetCapability(ImTwain80.Capabilities.Unit, ImTwain80.Units.Centimeters, ImTwain80.DataTypes.UINT16)
         MsgBox("Using Centimeters")
         'Get the bottom right of the capablity area, USE THESE AS THE USER limit 
-        IMTwain.GetCapability(4369, attrib, lngRC)
-        IMTwain.GetCapability(4370, attrib2, lngRC)
+        IMTwain.GetCapability(ImTwain80.Capabilities.ICAP_PHYSICALWIDTH, attrib, lngRC)
+        IMTwain.GetCapability(ImTwain80.Capabilities.ICAP_PHYSICALHEIGHT, attrib2, lngRC)
 
         frame = New ImTwain80.FrameClass()
         'SET UP A LAYOUT FRAME TO SPECIFY AREA TO BE SCANNED
@@ -350,7 +348,7 @@ ErrOpenHandler:
         frame.Top = 0 'min T
         frame.Right = attrib 'max R
         frame.Bottom = attrib2  'max B
-        IMTwain.SetCapability(4372, frame, 8)
+        IMTwain.SetCapability(ImTwain80.Capabilities.ICAP_FRAMES, frame, ImTwain80.DataTypes.FRAME)
 
         IMTwain.MaxPages = 1
 
@@ -400,28 +398,28 @@ ErrOpenHandler:
     Private Sub mnu25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu25.Click
         ' AutoScale is switched off before the fixed Magnification is set, in the same order as
         ' mnuNoScale_Click.
-        IM.AutoScale = 0
+        IM.AutoScale = IMActX8.enumAutoScale.NoScale
         IM.Magnification = 25
         IM.Refresh()
 
     End Sub
 
     Private Sub mnu50_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu50.Click
-        IM.AutoScale = 0
+        IM.AutoScale = IMActX8.enumAutoScale.NoScale
         IM.Magnification = 50
         IM.Refresh()
 
     End Sub
 
     Private Sub mnu150_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu150.Click
-        IM.AutoScale = 0
+        IM.AutoScale = IMActX8.enumAutoScale.NoScale
         IM.Magnification = 150
         IM.Refresh()
       
     End Sub
 
     Private Sub mnu200_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu200.Click
-        IM.AutoScale = 0
+        IM.AutoScale = IMActX8.enumAutoScale.NoScale
         IM.Magnification = 200
         IM.Refresh()
 
@@ -440,13 +438,13 @@ ErrOpenHandler:
         IM.PrnHdc = hPrnDc.ToInt32
         Dim PhysicalTop As Double
         Dim PhysicalLeft As Double
-        Dim lngTextAvose As Integer
+        Dim lngResolution As Integer
         ' An image that reports no horizontal resolution is printed as if it were 300 dpi, which
         ' also keeps the divisions below from dividing by zero.
         If IM.ImageXRes <> 0 Then
-            lngTextAvose = IM.ImageXRes
+            lngResolution = IM.ImageXRes
         Else
-            lngTextAvose = 300
+            lngResolution = 300
         End If
 
 
@@ -457,8 +455,8 @@ ErrOpenHandler:
 
         ' Pixels are turned into 1/1440-inch units at the image resolution. For example, 2400 px
         ' at 300 dpi gives 2400 * 1440 / 300 = 11520, which is 8 inches.
-        nWidth = IM.ImageWidth * 1440 / lngTextAvose
-        nHeight = IM.ImageHeight * 1440 / lngTextAvose
+        nWidth = IM.ImageWidth * 1440 / lngResolution
+        nHeight = IM.ImageHeight * 1440 / lngResolution
         With IM
             ' The destination box is centred on the page. With the numbers above, DstLeft = 6120 -
             ' 5760 = 360 and DstRight = 11880.
