@@ -220,8 +220,6 @@ ScanDone:
         Dim container As ImTwain80.IEnumeration
         Dim Desc As String
         Dim good As Boolean = True
-        Dim replaceable As Boolean
-        Dim Val1, current As Object
         Dim newtype As Integer
         Dim nTag As New TagData
         If ImTwain.GetCapability(cap, val, newtype) Then
@@ -232,15 +230,13 @@ ScanDone:
                 container = CType(val, ImTwain80.IEnumeration)
                 ' The current value is read from the enumeration's own list, using its Current
                 ' position.
-                current = container.Items(container.Current)
-                nTag.CurrentValue = current
+                nTag.CurrentValue = container.Items(container.Current)
                 nTag.Container = TagData.ContainerType.enumeration
                 nTag.PossibleValues = container
                 nTag.Display = TagData.DisplayType.combo
             ElseIf TypeOf val Is ImTwain80.IRange Then
                 range = CType(val, ImTwain80.IRange)
-                Val1 = range.Current
-                nTag.CurrentValue = Val1
+                nTag.CurrentValue = range.Current
                 nTag.Container = TagData.ContainerType.range
                 nTag.PossibleValues = range
                 nTag.Display = TagData.DisplayType.updown
@@ -269,7 +265,6 @@ ScanDone:
             good = False
         End If
         If good Then
-            replaceable = False
             Desc = cap.ToString.Replace("_", " ") & ":  "
             Desc = Desc & GetDescription(cap, nTag.CurrentValue, newtype)
             node = New TreeNode(Desc, 0, 0)

@@ -10,8 +10,7 @@ Partial Public Class MainFrm : Inherits System.Windows.Forms.Form
     ''' keep STAThread.
     ''' </summary>
     <STAThread()> Public Shared Sub Main()
-        Dim openFrom As New MainFrm()
-        Application.Run(openFrom)
+        Application.Run(New MainFrm())
     End Sub
     Public Sub New()
         InitializeComponent()

@@ -53,7 +53,6 @@ Public Class TagData
     ''' </summary>
     Public Sub New()
         bdirty = False
-        bdirty = False
         tt = TagType.none
         cap = 0
         dt = 0

@@ -278,7 +278,7 @@ ErrOpenHandler:
         IMTwain.NegotiateCapability(ImTwain80.Capabilities.Icap_Custom_Paper_Size, layout_frame)
 
         'GET/SET PIXEL TYPE WE WANT (b/w,grayscale,color)
-        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Pixel_Type, ImTwain80.PixelTypes.twpt_RGB)
+        IMTwain.NegotiateCapability(ImTwain80.Capabilities.Pixel_Type, ImTwain80.PixelTypes.TWPT_RGB)
 
         'MAXIMUM NUMBER OF PAGES TO SCAN
         IMTwain.MaxPages = 1
