@@ -11,7 +11,7 @@ namespace FXLib
 			UCOMIConnectionPoint pNativeConnectionPoint = null;
 			Guid uuid = new Guid(new byte[] { 0x1a, 0x60, 0xf1, 0x3b, 0x37, 0x5d, 0x7b, 0x47, 0xbe, 0x2e, 0xb8, 0x59, 0x9a, 0x1d, 0x8f, 0x45 });
 			m_ConnectionPointContainer.FindConnectionPoint(ref uuid, out pNativeConnectionPoint);
-			m_ConnectionPoint = (UCOMIConnectionPoint) pNativeConnectionPoint;
+			m_ConnectionPoint = pNativeConnectionPoint;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		

@@ -41,7 +41,7 @@ namespace IMActX8
 			// The lookup has to succeed before any Advise call, because every add uses the
 			// connection point this returns.
 			m_ConnectionPointContainer.FindConnectionPoint(ref IID_TGT, out pCP);
-			m_ConnectionPoint = (UCOMIConnectionPoint)pCP;
+			m_ConnectionPoint = pCP;
 			// A fresh list each time, so sinks from an earlier, released connection are never
 			// carried over.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -838,7 +838,7 @@ namespace IMActX8
 				0xb7, 0x6e, 0xcd, 0xe,  
 				0x1b, 0x1d, 0x13, 0x63});
 			m_ConnectionPointContainer.FindConnectionPoint(ref IID_TGT, out pCP);
-			m_ConnectionPoint = (UCOMIConnectionPoint)pCP;
+			m_ConnectionPoint = pCP;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 	

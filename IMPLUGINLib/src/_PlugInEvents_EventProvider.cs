@@ -21,7 +21,7 @@ namespace IMPLUGINLib
 			 0x4f, 0xBF, 0x5f, 0x7c, 0xAB, 0xE9, 0xEA, 0x3A, 0xDE } );
 
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_guid, out tmp );
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmp;
+			m_ConnectionPoint = tmp;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 
