@@ -5,7 +5,7 @@ using System.Windows.Forms;
 
 static class Hosting
 {
-    /// <summary>The wrapper on a shown form, initialised as the designer does.</summary>
+    /// <summary>The wrapper on a shown form, initialised as the designer does, once the window manager has made the form active.</summary>
     public static T Hosted<T>(T control) where T : Control
     {
         var form = new Form();
@@ -14,6 +14,9 @@ static class Hosting
         form.Controls.Add(control);
         ((ISupportInitialize)control).EndInit();
         form.Show();
+        form.Activate();
+        for (var until = System.DateTime.Now.AddSeconds(5); Form.ActiveForm != form && System.DateTime.Now < until; System.Threading.Thread.Sleep(20))
+            Application.DoEvents();
         return control;
     }
 
